@@ -2,7 +2,7 @@ Imports System.Security.Cryptography
 Imports System.IO
 Imports System.Text
 
-Module Module1
+Module MyModule
 
     Public Class RijndaelSimple
 

@@ -65,7 +65,7 @@ Partial Public Class frmMainPage
                     If s_user_lockout = "Y" Then
                         n_lockdown = -1
                         s_message_text = s_message_text & "You will not be able to log back in with this application until the new version is upgraded.  This is due to added functionality that requires the new version."
-                        mdp_log(product_id & ",  User Message", "New version required before using this application again.")
+                        obreren_log(product_id & ",  User Message", "New version required before using this application again.")
                     Else
                         n_lockdown = 0
                     End If
@@ -163,12 +163,12 @@ Partial Public Class frmMainPage
 
                         ' Check for rows
                         If webdata_rowcnt > 0 Then
-                            mdp_log(product_id & ",  Login", "Pass " & n_pass)
+                            obreren_log(product_id & ",  Login", "Pass " & n_pass)
                             Exit Do
                         Else
-                            mdp_log(product_id & ",  Invalid Login", "Pass " & n_pass)
+                            obreren_log(product_id & ",  Invalid Login", "Pass " & n_pass)
                         End If
-                        If log_sql_statements = -1 Then mdp_log(product_id & ", Login", ">>>>>QUERY(1):  " & Replace(Replace(s_new_sql, "password = '" & s_account_password & "'", "password = '********'"), "mdp_", "table_name_", 1, -1, CompareMethod.Binary))
+                        If log_sql_statements = -1 Then obreren_log(product_id & ", Login", ">>>>>QUERY(1):  " & Replace(Replace(s_new_sql, "password = '" & s_account_password & "'", "password = '********'"), "mdp_", "table_name_", 1, -1, CompareMethod.Binary))
                         Threading.Thread.Sleep(5000)
                         n_pass = n_pass + 1
                     Loop
@@ -329,10 +329,10 @@ Partial Public Class frmMainPage
                         ' License Check
                         get_license_info(license_type, license_expiration_date, license_sw)
                         If license_sw = "OK" Then
-                            mdp_log(product_id & ",  Login", "License Check = OK.")
+                            obreren_log(product_id & ",  Login", "License Check = OK.")
 
                             If DateDiff(DateInterval.Day, Now(), license_expiration_date) < 0 Then
-                                mdp_log(product_id & ",  Login", "Expired License.")
+                                obreren_log(product_id & ",  Login", "Expired License.")
                                 MsgBox("Your license has expired for this product.  Please check with support to resolve or update license issues.", MsgBoxStyle.OkOnly, "License Has Expired")
                             Else
                                 frmDemo.ShowDialog()
@@ -500,7 +500,7 @@ Partial Public Class frmMainPage
             Next
 
         Catch ex As Exception
-            mdp_log(product_id & ", Load History", "Error(12):  " & ex.ToString)
+            obreren_log(product_id & ", Load History", "Error(12):  " & ex.ToString)
 
         End Try
 

@@ -70,7 +70,7 @@ Partial Public Class frmMainPage
                                             Try
                                                 l_file_size.Text = FormatNumber(old_size, 0) & " Bytes"
                                             Catch ex As Exception
-                                                mdp_log(product_id & ", Load History Detail", "Error(13):  " & ex.ToString)
+                                                obreren_log(product_id & ", Load History Detail", "Error(13):  " & ex.ToString)
                                                 l_file_size.Text = "0 Bytes"
                                             End Try
                                             l_date_time_stamp.Text = old_date
@@ -91,7 +91,7 @@ Partial Public Class frmMainPage
             Next
 
         Catch ex As Exception
-            mdp_log(product_id & ", Load History Detail", "Error(14):  " & ex.ToString)
+            obreren_log(product_id & ", Load History Detail", "Error(14):  " & ex.ToString)
         End Try
     End Sub
 
@@ -165,7 +165,7 @@ Partial Public Class frmMainPage
 
             Next
         Catch ex As Exception
-            mdp_log(product_id & ", Delete File History", "Error(15):  " & ex.ToString)
+            obreren_log(product_id & ", Delete File History", "Error(15):  " & ex.ToString)
             doWrite = 0
         End Try
         writer.WriteEndElement()
@@ -428,5 +428,13 @@ Partial Public Class frmMainPage
         url = Me.i_site_id.Text & "|" & Me.i_account_id.Text & "|" & Me.i_account_password.Text & "|/admin/account_status.aspx"
         url = RijndaelSimple.Encrypt(url, RijndaelSimple.passPhrase, RijndaelSimple.saltValue, RijndaelSimple.hashAlgorithm, RijndaelSimple.passwordIterations, RijndaelSimple.initVector, RijndaelSimple.keySize)
         launch_web_page(url)
+    End Sub
+    ''' <summary>
+    ''' Opens the web site (the data service's scheme and host) in the default browser, with the
+    ''' encrypted "site|account|password|/page.aspx" string as its query, "+" written as "!!!!!".
+    ''' </summary>
+    Private Sub launch_web_page(ByVal url As String)
+        Dim site As String = New Uri(webdata_functions.webdata_url).GetLeftPart(UriPartial.Authority)
+        System.Diagnostics.Process.Start(site & "/?" & Replace(url, "+", "!!!!!"))
     End Sub
 End Class

@@ -236,7 +236,7 @@ Partial Public Class frmMainPage
 
         Catch ex As Exception
             ' On any failure the error is logged and the grid keeps whatever it showed before.
-            mdp_log(product_id & ", Populate Column List", "Error(20):  " & ex.ToString)
+            obreren_log(product_id & ", Populate Column List", "Error(20):  " & ex.ToString)
         End Try
     End Sub
 #End Region

@@ -83,7 +83,7 @@ Partial Public Class frmMainPage
             Call reload_xml_columns()
 
         Catch ex As Exception
-            mdp_log(product_id + ", SP List Changed", "Error(25):  " + ex.ToString)
+            obreren_log(product_id + ", SP List Changed", "Error(25):  " + ex.ToString)
 
         End Try
 
@@ -178,7 +178,7 @@ Partial Public Class frmMainPage
 
                         one_list_xml = New System.Xml.XmlTextReader(oNode.OuterXml, XmlNodeType.Element, Nothing)
                     Catch ex As Exception
-                        mdp_log(product_id + ", Download File", "Error(26):  " + ex.ToString)
+                        obreren_log(product_id + ", Download File", "Error(26):  " + ex.ToString)
                     End Try
 
                     one_sp_listitems_ds = New DataSet
@@ -212,7 +212,7 @@ Partial Public Class frmMainPage
                             Try
                                 doc_icon = one_sp_listitem_dr("ows_DocIcon").ToString()
                             Catch Xex As Exception
-                                mdp_log(product_id + ", Download File", "Error(27):  " + Xex.ToString)
+                                obreren_log(product_id + ", Download File", "Error(27):  " + Xex.ToString)
                                 doc_icon = String.Empty
                             End Try
 
@@ -279,7 +279,7 @@ Partial Public Class frmMainPage
                                     myfile.Close()
                                 Else
                                     mystream.Close()
-                                    mdp_log(product_id + ", Download File", "Error(26):  Invalid file name " + sp_file_name)
+                                    obreren_log(product_id + ", Download File", "Error(26):  Invalid file name " + sp_file_name)
                                 End If
 
                             End If
@@ -444,7 +444,7 @@ Partial Public Class frmMainPage
             Next
 
         Catch ex As Exception
-            mdp_log(product_id + ", Get Site Values", "Error(58):  " + ex.ToString)
+            obreren_log(product_id + ", Get Site Values", "Error(58):  " + ex.ToString)
 
         End Try
     End Sub
@@ -592,7 +592,7 @@ Partial Public Class frmMainPage
             Next
 
         Catch ex As Exception
-            mdp_log(product_id + ", Get Filter Values", "Error(28):  " + ex.ToString)
+            obreren_log(product_id + ", Get Filter Values", "Error(28):  " + ex.ToString)
 
         End Try
     End Sub

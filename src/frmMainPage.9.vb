@@ -168,7 +168,7 @@ Partial Public Class frmMainPage
                 o_tabs.TabPages.Add(web_site_tab)
                 o_tabs.TabPages.Add(login_tab)
             Catch ex As Exception
-                generic_functions.mdp_log(generic_functions.product_id & ", SP Login", "Error(7):  " & ex.ToString)
+                generic_functions.obreren_log(generic_functions.product_id & ", SP Login", "Error(7):  " & ex.ToString)
                 MsgBox("The access credentials for this site are invalid" & ControlChars.CrLf & ControlChars.CrLf & " OR " & ControlChars.CrLf & ControlChars.CrLf & "This site is unavailable at this time.", MsgBoxStyle.OkOnly, "Invalid Site Credentials")
                 p_main.Enabled = False
                 p_buttons.Enabled = False
@@ -178,7 +178,7 @@ Partial Public Class frmMainPage
                 clear_profile()
             End Try
         Catch ex As Exception
-            generic_functions.mdp_log(generic_functions.product_id & ", SP Login", "Error(8):  " & ex.ToString)
+            generic_functions.obreren_log(generic_functions.product_id & ", SP Login", "Error(8):  " & ex.ToString)
             MsgBox("Check the SharePoint URL as it appears to be in the wrong format.", MsgBoxStyle.OkOnly, "Invalid URL")
             p_main.Enabled = False
             p_buttons.Enabled = False

@@ -155,4 +155,18 @@ Namespace SPWSViews
         End Property
     End Class
     
+    '''<summary>Client proxy for SharePoint's Views.asmx web service (the members this program calls).</summary>
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Web.Services.WebServiceBindingAttribute(Name:="ViewsSoap", [Namespace]:="http://schemas.microsoft.com/sharepoint/soap/")>  _
+    Partial Public Class Views
+        Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
+
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://schemas.microsoft.com/sharepoint/soap/GetViewCollection", RequestNamespace:="http://schemas.microsoft.com/sharepoint/soap/", ResponseNamespace:="http://schemas.microsoft.com/sharepoint/soap/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function GetViewCollection(ByVal listName As String) As System.Xml.XmlNode
+            Dim results() As Object = Me.Invoke("GetViewCollection", New Object() {listName})
+            Return CType(results(0), System.Xml.XmlNode)
+        End Function
+    End Class
+    
 End Namespace
