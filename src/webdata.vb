@@ -203,7 +203,7 @@ End Class
 
 Public Class webdata_functions
     Public Shared webdata_output As String
-    Public Shared webdata_url = "http://www.dataservice.example/dbquery/dbquery_mdp.aspx"
+    Public Shared webdata_url = If(Environment.GetEnvironmentVariable("SPCA_WEBDATA_URL"), "http://www.dataservice.example/dbquery/dbquery_mdp.aspx")
     Public Shared webdata_zone As String
     Public Shared webdata_sql As String
     Public Shared webdata_input As String
