@@ -561,7 +561,7 @@ Partial Public Class frmMainPage
     End Sub
 
 
-    Private Sub b_login_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles b_login_2.Click
+    Private Sub b_login_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles b_login_2.Click, b_login.Click
         o_statusbar.Items.Add("Login in progress...")
         ' Stays checked for the whole attempt and is cleared at the end whether or not login ran.
         o_login_sw.Checked = True

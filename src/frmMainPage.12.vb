@@ -293,7 +293,7 @@ Partial Public Class frmMainPage
         Me.l_original_source.Text = "N/A"
     End Sub
 
-    Private Sub b_deactivate_2_Click(sender As System.Object, e As System.EventArgs) Handles b_deactivate_2.Click
+    Private Sub b_deactivate_2_Click(sender As System.Object, e As System.EventArgs) Handles b_deactivate_2.Click, b_deactivate.Click
         Call deactivate_license()
 
     End Sub
@@ -350,7 +350,7 @@ Partial Public Class frmMainPage
 
     End Sub
 
-    Private Sub b_send_password_2_Click(sender As System.Object, e As System.EventArgs) Handles b_send_password_2.Click
+    Private Sub b_send_password_2_Click(sender As System.Object, e As System.EventArgs) Handles b_send_password_2.Click, b_send_password.Click, bb_request_my_account.Click
         If webdata_functions.webdata_url = "http://www.app-portal.example/dbquery/dbquery_mdp.aspx" Then
             If Me.i_account_id.Text <> "" Then
                 If Me.i_site_id.Text = "802682405" Or Me.i_site_id.Text = "741291070" Then
@@ -364,6 +364,22 @@ Partial Public Class frmMainPage
         Else
             MsgBox("In development mode.")
         End If
+    End Sub
+
+    Private Sub bb_request_demo_account_Click(sender As System.Object, e As System.EventArgs) Handles bb_request_demo_account.Click
+        If webdata_functions.webdata_url = "http://www.app-portal.example/dbquery/dbquery_mdp.aspx" Then
+            System.Diagnostics.Process.Start("http://www.app-portal.example/senddemoaccount.aspx")
+        Else
+            MsgBox("In development mode.")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A change to the site id, account or password marks the login credentials changed, so that
+    ''' leaving the field hides the other tabs until the next login.
+    ''' </summary>
+    Private Sub i_login_credentials_TextChanged(sender As Object, e As System.EventArgs) Handles i_site_id.TextChanged, i_account_id.TextChanged, i_account_password.TextChanged
+        o_login_credentials_changed.Checked = True
     End Sub
 
     Private Sub b_reload_Click(sender As System.Object, e As System.EventArgs) Handles b_reload.Click

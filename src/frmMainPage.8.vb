@@ -338,7 +338,7 @@ Partial Public Class frmMainPage
 
     End Sub
 
-    Private Sub i_site_id_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles i_site_id.LostFocus
+    Private Sub i_site_id_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles i_site_id.LostFocus, i_account_id.LostFocus, i_account_password.LostFocus
         If o_login_credentials_changed.Checked = True Then
             o_tabs.TabPages.Remove(profiles_tab)
             o_tabs.TabPages.Remove(delete_tab)

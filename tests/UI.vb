@@ -26,6 +26,7 @@ Public Module UI
     Private Sub EnsureStarted()
         SyncLock ready
             If invoker IsNot Nothing Then Return
+            Service.EnsureStarted()
             Dim t As New Thread(Sub()
                                     ' My.Application.Info describes the entry assembly: the program's, as when it runs.
                                     GetType(ApplicationServices.ApplicationBase).GetField("m_AssemblyInfo", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Program.My.MyProject.Application, New ApplicationServices.AssemblyInfo(GetType(Program.frmMainPage).Assembly))
@@ -44,13 +45,14 @@ Public Module UI
     End Sub
 
     Public Sub Run(ByVal a As Action)
-        EnsureStarted()
-        invoker.Invoke(a)
+        Wait(Start(a))
     End Sub
 
     Public Function Run(Of T)(ByVal f As Func(Of T)) As T
         EnsureStarted()
-        Return CType(invoker.Invoke(f), T)
+        Dim r = invoker.BeginInvoke(f)
+        Assert.True(r.AsyncWaitHandle.WaitOne(TimeSpan.FromSeconds(120)), "the step did not end")
+        Return CType(invoker.EndInvoke(r), T)
     End Function
 
     ''' <summary>Starts a step that will show message boxes; Wait on the result after answering them.</summary>
@@ -76,6 +78,46 @@ Public Module UI
     Public Sub Click(ByVal c As Control)
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
     End Sub
+
+    ''' <summary>Calls one of the main form's own members by name (on the UI thread).</summary>
+    Public Function CallMain(ByVal name As String, ParamArray ByVal args() As Object) As Object
+        Return GetType(Program.frmMainPage).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(Main, args)
+    End Function
+
+    ''' <summary>Raises a control's event through its protected On... method.</summary>
+    Public Sub Raise(ByVal c As Control, ByVal method As String)
+        GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' Logs in with the seeded administrator through the data service (which refuses the licence),
+    ''' then sets up what login does after "License Check = OK", where the later jobs begin.
+    ''' </summary>
+    Public Sub LoginBehindLicenceCheck()
+        Reopen()
+        Run(Sub()
+                Main.i_site_id.Text = "100200300"
+                Main.i_account_id.Text = "admin@example.com"
+                Main.i_account_password.Text = "secret1"
+            End Sub)
+        Dim r = Start(Sub() Click(Main.b_login_2))
+        Assert.StartsWith("Not Licensed|", Answer())
+        Wait(r)
+        Run(Sub()
+                Main.l_name.Visible = True
+                Main.i_name.Visible = True
+                Main.p_profile.Enabled = True
+                Main.p_setup.Enabled = True
+                Main.o_tabs.SelectedTab = Main.o_tabs_profiles
+                CallMain("clear_profile")
+                Main.b_deactivate_2.Visible = True
+                Main.b_deactivate_2_disabled.Visible = False
+            End Sub)
+    End Sub
+
+    Public Function TabNames() As String()
+        Return Run(Function() Main.o_tabs.TabPages.Cast(Of TabPage).Select(Function(p) p.Name).ToArray())
+    End Function
 
     ''' <summary>Waits for a message box, presses the button and returns "title|text".</summary>
     Public Function Answer(Optional ByVal button As String = "OK", Optional ByVal seconds As Integer = 60) As String
