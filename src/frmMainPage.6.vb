@@ -14,8 +14,8 @@ Partial Public Class frmMainPage
         Debug.Print("--------------list change ----------------------")
 
 
-        ' Every filter field is cleared and column_filter_sw reset to 0 on each list change, so
-        ' the view binding below always runs from this handler.
+        ' Every filter field is cleared on each list change. The views are bound again unless the
+        ' view handler called this one (column_filter_sw -1), so a chosen view stays chosen.
         i_document_category.Text = ""
         i_column_filter_name_1_select.Text = ""
         i_column_filter_operator_1_select.Text = ""
@@ -26,7 +26,6 @@ Partial Public Class frmMainPage
         i_column_filter_value_2_select.Text = ""
         i_column_filter_reset_2_select.Text = ""
         o_column_filter_all.Checked = True
-        column_filter_sw = 0
 
         Try
             WSViews = New SPWSViews.Views
@@ -72,6 +71,7 @@ Partial Public Class frmMainPage
                 DvSearchesSort = Nothing
 
             End If
+            column_filter_sw = 0
 
             _Table = Nothing
             DsViews = Nothing
@@ -90,8 +90,9 @@ Partial Public Class frmMainPage
     End Sub
 
     Private Sub i_view_name_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles i_view_name.SelectedIndexChanged
-        ' The list handler runs first to rebind the views and clear the filters. The column reload
-        ' and highlight then apply on top of that fresh state.
+        ' The list handler runs first to clear the filters, keeping the chosen view. The column
+        ' reload and highlight then apply on top of that fresh state.
+        column_filter_sw = -1
         i_sp_list_SelectedIndexChanged(sender, e)
         Debug.Print("i_view_name_SelectedIndexChanged")
         Call reload_xml_columns()

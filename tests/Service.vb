@@ -8,12 +8,13 @@ Imports Mono.Data.Sqlite
 ''' </summary>
 Public Module Service
     Private server As Process
+    Public Property Prefix As String
     Public ReadOnly Property DbFile As String = Path.Combine(Path.GetTempPath(), "spca-tests-" & Process.GetCurrentProcess().Id & ".db")
 
     Public Sub EnsureStarted()
         If server IsNot Nothing Then Return
         Dim port As Integer = 18000 + Process.GetCurrentProcess().Id Mod 1000
-        Dim prefix As String = "http://127.0.0.1:" & port & "/"
+        Prefix = "http://127.0.0.1:" & port & "/"
         Environment.SetEnvironmentVariable("SPCA_WEBDATA_URL", prefix & "dbquery/dbquery_mdp.aspx")
         File.Delete(DbFile)
         server = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(UI.Folder, "DataService.exe") & """ " & prefix & " """ & DbFile & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})

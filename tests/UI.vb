@@ -84,6 +84,11 @@ Public Module UI
         Return GetType(Program.frmMainPage).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(Main, args)
     End Function
 
+    ''' <summary>One of the main form's private controls, by name (on the UI thread).</summary>
+    Public Function Control(Of T)(ByVal name As String) As T
+        Return CType(GetType(Program.frmMainPage).GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Main), T)
+    End Function
+
     ''' <summary>Raises a control's event through its protected On... method.</summary>
     Public Sub Raise(ByVal c As Control, ByVal method As String)
         GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
@@ -117,6 +122,16 @@ Public Module UI
 
     Public Function TabNames() As String()
         Return Run(Function() Main.o_tabs.TabPages.Cast(Of TabPage).Select(Function(p) p.Name).ToArray())
+    End Function
+
+    ''' <summary>Waits for a dialog of the program's to open and returns it.</summary>
+    Public Function Dialog(Of T As Form)() As T
+        For i As Integer = 1 To 300
+            Dim found = Run(Function() Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible))
+            If found IsNot Nothing Then Return found
+            Thread.Sleep(100)
+        Next
+        Throw New TimeoutException("no " & GetType(T).Name)
     End Function
 
     ''' <summary>Waits for a message box, presses the button and returns "title|text".</summary>

@@ -2,6 +2,7 @@
 ' webdata's requests from a SQLite database made from schema.sql: the SQL in cmd is decoded
 ' (RijndaelSimple, then gzip and base64), run with the s value where it says [SID], and the result
 ' is sent back encrypted between [DATA BEGIN] and [DATA END].
+' The same server answers for the SharePoint site stand-in (SharePoint.vb).
 ' Start: DataService.exe [url prefix] [database file]
 Imports System.IO.Compression
 Imports System.Net
@@ -29,6 +30,7 @@ Module DataService
             Dim ctx As HttpListenerContext = listener.GetContext()
             Dim reply As String
             Try
+                If SharePoint.Answer(ctx) Then Continue Do
                 reply = Answer(ctx.Request.RawUrl)
             Catch ex As Exception
                 ctx.Response.StatusCode = 500
