@@ -399,6 +399,7 @@ Partial Public Class frmMainPage
         i_document_category.Text = keeper
         Call get_filter_values()
         i_document_category.Text = keeper
+        Call get_site_values("LIST")
         Call highlight_columns()
     End Sub
 

@@ -24,6 +24,94 @@ Public Class ProfileTests
         Return UI.Run(Function() UI.Control(Of ListBox)("i_sp_list").Items.Cast(Of DataRowView).Select(Function(v) CStr(v("TitleRender"))).ToArray())
     End Function
 
+    Private Shared ReadOnly Property ProfileFile As String
+        Get
+            Return Path.Combine(UI.Folder, "MDPSPCA_100200300_" & Environment.UserName & ".xml")
+        End Get
+    End Property
+
+    ''' <summary>Logs in to the site, picks the library and enters a category with the given columns.</summary>
+    Public Shared Sub EnterProfile(ByVal category As String, ParamArray ByVal columns() As String)
+        UI.Run(Sub()
+                   UI.Control(Of ListBox)("i_sp_list").SelectedIndex = 1
+                   UI.Main.i_document_category.Text = category
+                   For Each item As ListViewItem In UI.Main.i_column_names.Items
+                       item.Selected = columns.Contains(item.Text)
+                   Next
+               End Sub)
+    End Sub
+
+    Public Shared Sub SaveProfile()
+        Dim r = UI.Start(Sub() UI.Click(UI.Main.b_save_profile_2))
+        Assert.Equal("Profile Update|This profile update is complete.", UI.Answer())
+        UI.Wait(r)
+    End Sub
+
+    <Fact>
+    Public Sub Save_profile_writes_the_profile_registers_the_folder_and_adds_the_approval_row()
+        File.Delete(ProfileFile)
+        Service.Sql("DELETE FROM obreren_client_folder")
+        UI.LoginBehindLicenceCheck()
+        SharePointLogin(SiteUrl)
+        EnterProfile("Finance", "Title", "Department")
+        Assert.Equal("Document Library", UI.Run(Function() UI.Main.i_list_type.Text))
+        SaveProfile()
+
+        Dim profile = XDocument.Load(ProfileFile).Descendants("Profile").Single()
+        Assert.Equal({"Shared Documents", "Finance"}, {profile.Element("List").Value, profile.Element("Category").Value})
+        Assert.Equal({"Department", "Title"}, profile.Elements("Column").Select(Function(c) c.Attribute("StaticName").Value).OrderBy(Function(n) n).ToArray())
+        Assert.Equal({UI.Folder.TrimEnd("/"c)}, Service.Sql("SELECT folder FROM obreren_client_folder WHERE folder_type = 'PROFILE' AND client_application = 'SPCA'"))
+        Assert.Equal("Finance", UI.Run(Function() CStr(UI.Main.i_category_approval_list.Rows(0).Cells(1).Value)))
+    End Sub
+
+    Private Shared Function SelectedColumns() As String()
+        Return UI.Run(Function() UI.Main.i_column_names.SelectedItems.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(n) n).ToArray())
+    End Function
+
+    <Fact>
+    Public Sub Choosing_a_category_brings_back_its_saved_profile()
+        File.Delete(ProfileFile)
+        UI.LoginBehindLicenceCheck()
+        SharePointLogin(SiteUrl)
+        EnterProfile("Finance", "Title", "Department")
+        SaveProfile()
+        EnterProfile("HR", "Title")
+        UI.Run(Sub() UI.Main.i_delete_on_removal.Checked = True)
+        SaveProfile()
+
+        UI.Run(Sub() UI.Main.i_document_category.SelectedItem = "Finance")
+        Assert.Equal({"Department", "Title"}, SelectedColumns())
+        Assert.False(UI.Run(Function() UI.Main.i_delete_on_removal.Checked))
+        UI.Run(Sub() UI.Main.i_document_category.SelectedItem = "HR")
+        Assert.Equal({"Title"}, SelectedColumns())
+        Assert.True(UI.Run(Function() UI.Main.i_delete_on_removal.Checked))
+        Assert.Equal({"Shared Documents", "All Documents"}, UI.Run(Function() {UI.Control(Of ListBox)("i_sp_list").Text, UI.Main.i_view_name.Text}))
+    End Sub
+
+    <Fact>
+    Public Sub Delete_profile_marks_its_documents_and_rewrites_the_profile_file_without_it()
+        File.Delete(ProfileFile)
+        Dim uploads = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "spc-uploads")).FullName
+        Service.Sql("DELETE FROM obreren_client_folder")
+        Service.Sql("INSERT INTO obreren_client_folder (site_id, computer_id, security_id, folder, folder_type, client_application) VALUES ('100200300', '" & Environment.MachineName & "', '" & Environment.UserName & "', '" & uploads & "', 'DOCUMENT', 'SPC')")
+        Service.Sql("INSERT INTO obreren_document (site_id, category_name, file_name) VALUES ('100200300', 'Finance', 'Budget.txt'), ('100200300', 'HR', 'Handbook.txt')")
+        UI.LoginBehindLicenceCheck()
+        SharePointLogin(SiteUrl)
+        EnterProfile("Finance", "Title")
+        SaveProfile()
+        EnterProfile("HR", "Title")
+        SaveProfile()
+
+        UI.Run(Sub() UI.Main.i_document_category.Text = "Finance")
+        Dim r = UI.Start(Sub() UI.Click(UI.Main.b_delete_profile_2))
+        Assert.StartsWith("Delete", UI.Answer("Yes"))
+        Assert.Equal("Profile Deleted|This profile has been deleted.", UI.Answer())
+        UI.Wait(r)
+        Assert.Equal({"HR"}, XDocument.Load(ProfileFile).Descendants("Category").Select(Function(c) c.Value).ToArray())
+        Assert.Equal({"Budget.txt"}, Service.Sql("SELECT file_name FROM obreren_document WHERE ready_to_delete = 'Y'"))
+        Service.Sql("DELETE FROM obreren_document")
+    End Sub
+
     <Fact>
     Public Sub SharePoint_login_loads_the_visible_lists_and_shows_the_tabs()
         UI.LoginBehindLicenceCheck()

@@ -40,6 +40,7 @@ Public Module Service
 
     ''' <summary>Runs SQL on the stand-in's database; returns the first column of each row.</summary>
     Public Function Sql(ByVal text As String) As List(Of String)
+        EnsureStarted()
         Dim rows As New List(Of String)
         Using db As New SqliteConnection("Data Source=" & DbFile)
             db.Open()
