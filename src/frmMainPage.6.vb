@@ -89,6 +89,13 @@ Partial Public Class frmMainPage
 
     End Sub
 
+    ''' <summary>
+    ''' A new list type means another list was chosen, which changes the profile.
+    ''' </summary>
+    Private Sub i_list_type_TextChanged(sender As System.Object, e As System.EventArgs) Handles i_list_type.TextChanged
+        o_profile_changed.Checked = True
+    End Sub
+
     Private Sub i_view_name_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles i_view_name.SelectedIndexChanged
         ' The list handler runs first to clear the filters, keeping the chosen view. The column
         ' reload and highlight then apply on top of that fresh state.

@@ -113,6 +113,110 @@ Public Class ProfileTests
     End Sub
 
     <Fact>
+    Public Sub Choosing_a_list_shows_its_type_views_and_content()
+        UI.LoginBehindLicenceCheck()
+        SharePointLogin(SiteUrl)
+        Dim types As New List(Of String)
+        For i = 0 To 3
+            Dim index = i
+            types.Add(UI.Run(Function()
+                                 UI.Control(Of ListBox)("i_sp_list").SelectedIndex = index
+                                 Return UI.Main.i_list_type.Text
+                             End Function))
+        Next
+        Assert.Equal({"List", "Document Library", "Survey", "Discussion Board"}, types)
+        UI.Run(Sub() UI.Control(Of ListBox)("i_sp_list").SelectedIndex = 1)
+        Assert.Equal({"All Documents", "By Department"}, UI.Run(Function() UI.Main.i_view_name.Items.Cast(Of DataRowView).Select(Function(v) CStr(v("DisplayName"))).ToArray()))
+        Assert.Equal({"Budget.txt", "Handbook.txt"}, UI.Run(Function() UI.Control(Of DataGridView)("o_list_content").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("ows_LinkFilename").Value)).ToArray()))
+    End Sub
+
+    <Fact>
+    Public Sub A_chosen_view_stays_and_view_only_shows_its_columns()
+        UI.LoginBehindLicenceCheck()
+        SharePointLogin(SiteUrl)
+        UI.Run(Sub() UI.Control(Of ListBox)("i_sp_list").SelectedIndex = 1)
+        UI.Run(Sub() UI.Main.i_view_name.SelectedIndex = 1)
+        Assert.Equal("By Department", UI.Run(Function() UI.Main.i_view_name.Text))
+        UI.Run(Sub() UI.Control(Of RadioButton)("o_column_filter_view").Checked = True)
+        ' The view's LinkFilename is the FileLeafRef column.
+        Assert.Equal({"Department", "FileLeafRef"}, UI.Run(Function() UI.Main.i_column_names.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).OrderBy(Function(n) n).ToArray()))
+        UI.Run(Sub() UI.Control(Of RadioButton)("o_column_filter_all").Checked = True)
+        Assert.Contains("Title", UI.Run(Function() UI.Main.i_column_names.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToArray()))
+    End Sub
+
+    Private Shared Function SaveRefused(ByVal category As String, ByVal list As Integer, ParamArray ByVal columns() As String) As String
+        EnterProfile(category, columns)
+        UI.Run(Sub() UI.Control(Of ListBox)("i_sp_list").SelectedIndex = list)
+        UI.Run(Sub() UI.Main.i_document_category.Text = category)
+        Dim r = UI.Start(Sub() UI.Click(UI.Main.b_save_profile_2))
+        Dim message = UI.Answer()
+        UI.Wait(r)
+        Return message.Substring(0, message.IndexOf("|"c))
+    End Function
+
+    <Fact>
+    Public Sub Save_profile_refuses_lists_bad_names_blank_columns_and_views_past_the_limit()
+        File.Delete(ProfileFile)
+        UI.LoginBehindLicenceCheck()
+        SharePointLogin(SiteUrl)
+        Assert.Equal("Invalid List Type", SaveRefused("News", 0, "Title"))
+        Assert.Equal("Invalid Profile Name", SaveRefused("Fin-ance", 1, "Title"))
+        Assert.Equal("Missing Profile Values", SaveRefused("Finance", 1))
+        Service.Sql("INSERT INTO mdp_view (site_id, view_name, state) VALUES ('100200300', 'Legal', 'Live')")
+        Service.Sql("UPDATE mdp_account SET max_view_count = 1")
+        Try
+            Assert.Equal("Maximum View Count Reached", SaveRefused("Finance", 1, "Title"))
+        Finally
+            Service.Sql("DELETE FROM mdp_view")
+            Service.Sql("UPDATE mdp_account SET max_view_count = 10")
+        End Try
+        Assert.False(File.Exists(ProfileFile))
+    End Sub
+
+    <Fact>
+    Public Sub SharePoint_login_to_a_wrong_or_malformed_address_gives_the_messages()
+        UI.LoginBehindLicenceCheck()
+        For Each test In {({Service.Prefix & "sites/other", "Invalid Site Credentials"}), ({"not a url", "Invalid URL"})}
+            Dim r = UI.Start(Sub() UI.Click(UI.Main.b_sharepoint_login_2))
+            Dim dialog = UI.Dialog(Of frmSPLogin)()
+            UI.Run(Sub()
+                       dialog.i_sp_site_url.Text = test(0)
+                       UI.Click(dialog.b_sharepoint_login_2)
+                   End Sub)
+            Assert.StartsWith(test(1) & "|", UI.Answer())
+            UI.Wait(r)
+        Next
+        Assert.DoesNotContain("o_tabs_delete", UI.TabNames())
+    End Sub
+
+    <Fact>
+    Public Sub The_login_dialog_offers_saved_sites_and_keeps_connections_that_profiles_use()
+        File.Delete(ProfileFile)
+        UI.LoginBehindLicenceCheck()
+        SharePointLogin(SiteUrl)
+        EnterProfile("Finance", "Title")
+        SaveProfile()
+
+        Dim r = UI.Start(Sub() UI.Click(UI.Main.b_sharepoint_login_2))
+        Dim dialog = UI.Dialog(Of frmSPLogin)()
+        Assert.Equal({SiteUrl}, UI.Run(Function() dialog.i_sp_site_url.Items.Cast(Of String).ToArray()))
+        Dim d = UI.Start(Sub()
+                             dialog.i_sp_site_url.SelectedIndex = 0
+                             UI.Click(dialog.b_delete_connection)
+                         End Sub)
+        Assert.StartsWith("Connection Has Profiles|", UI.Answer())
+        UI.Wait(d)
+        d = UI.Start(Sub()
+                         dialog.i_sp_site_url.Text = "http://elsewhere.example/sites/x"
+                         UI.Click(dialog.b_delete_connection)
+                     End Sub)
+        Assert.Equal("Delete Connection|Are you sure you want to delete this connection?", UI.Answer("No"))
+        UI.Wait(d)
+        UI.Run(Sub() dialog.Close())
+        UI.Wait(r)
+    End Sub
+
+    <Fact>
     Public Sub SharePoint_login_loads_the_visible_lists_and_shows_the_tabs()
         UI.LoginBehindLicenceCheck()
         SharePointLogin(SiteUrl)
