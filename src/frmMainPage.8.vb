@@ -52,11 +52,11 @@ Partial Public Class frmMainPage
                     internal_list_id = System.IO.Path.GetDirectoryName(internal_list_id)
 
                     Dim pathpart As String = internal_list_id
-                    If pathpart.Substring(0, 1) = "\" Then
+                    If pathpart.Substring(0, 1) = Path.DirectorySeparatorChar Then
                         pathpart = pathpart.Substring(1)
                     End If
-                    If InStr(pathpart, "\") > 0 Then
-                        pathpart = pathpart.Substring(0, InStr(pathpart, "\") - 1)
+                    If InStr(pathpart, Path.DirectorySeparatorChar) > 0 Then
+                        pathpart = pathpart.Substring(0, InStr(pathpart, Path.DirectorySeparatorChar) - 1)
                     End If
 
                     internal_list_id = pathpart

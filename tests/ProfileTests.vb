@@ -5,7 +5,7 @@ Public Class ProfileTests
 
     Public Shared ReadOnly Property SiteUrl As String
         Get
-            Return Service.Prefix & "sites/demo"
+            Return Service.Prefix.TrimEnd("/"c)
         End Get
     End Property
 
@@ -91,6 +91,7 @@ Public Class ProfileTests
     <Fact>
     Public Sub Delete_profile_marks_its_documents_and_rewrites_the_profile_file_without_it()
         File.Delete(ProfileFile)
+        Service.Sql("DELETE FROM obreren_document")
         Dim uploads = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "spc-uploads")).FullName
         Service.Sql("DELETE FROM obreren_client_folder")
         Service.Sql("INSERT INTO obreren_client_folder (site_id, computer_id, security_id, folder, folder_type, client_application) VALUES ('100200300', '" & Environment.MachineName & "', '" & Environment.UserName & "', '" & uploads & "', 'DOCUMENT', 'SPC')")
@@ -214,6 +215,57 @@ Public Class ProfileTests
         UI.Wait(d)
         UI.Run(Sub() dialog.Close())
         UI.Wait(r)
+    End Sub
+
+    <Fact>
+    Public Sub Delete_tab_lists_the_uploaded_files_shows_details_and_deletes_a_document()
+        File.Delete(ProfileFile)
+        Dim spc = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "spc-profile")).FullName
+        Dim uploads = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "spc-uploads")).FullName
+        File.WriteAllText(Path.Combine(spc, "MDPSPCconfig.xml"), "<Configuration><Account><Site_ID>100200300</Site_ID><Enable_Category_Approval>Yes</Enable_Category_Approval><Approval Category=""Finance"" Required=""Yes"" Email_Address=""boss@example.com"" Pending_Review=""No"" /></Account></Configuration>")
+        Dim who = "'" & Environment.MachineName & "', '" & Environment.UserName & "'"
+        Service.Sql("DELETE FROM obreren_client_folder")
+        Service.Sql("INSERT INTO obreren_client_folder (site_id, computer_id, security_id, folder, folder_type, client_application) VALUES ('100200300', " & who & ", '" & spc & "', 'PROFILE', 'SPC'), ('100200300', " & who & ", '" & uploads & "', 'DOCUMENT', 'SPC')")
+        Service.Sql("DELETE FROM obreren_document")
+        Service.Sql("INSERT INTO obreren_document (site_id, category_name, file_name) VALUES ('100200300', 'Finance', 'Budget_1.txt')")
+        UI.LoginBehindLicenceCheck()
+        SharePointLogin(SiteUrl)
+        EnterProfile("Finance", "Title")
+        SaveProfile()
+        Dim history = Path.Combine(UI.Folder, "MDPSPC_100200300_" & New Uri(SiteUrl).Authority & "_Shared Documents_history.xml")
+        SharePointLogin(SiteUrl)
+        File.WriteAllText(history, "<History><File Original_Name=""Budget.txt"" MDP_Name=""Budget_1.txt"" Category=""Finance"" Size=""1234"" Date=""2026-01-05"" Owner=""Ada"" Source=""Shared Documents"" /><File Original_Name=""Handbook.txt"" MDP_Name=""Handbook_2.txt"" Category=""HR"" Size=""10"" Date=""2026-02-11"" Owner=""Ada"" Source=""Shared Documents"" /></History>")
+
+        UI.Run(Sub()
+                   UI.Main.o_tabs.SelectedTab = UI.Main.o_tabs_delete
+                   UI.Raise(UI.Main.o_tabs, "OnClick")
+               End Sub)
+        Assert.Equal("boss@example.com", UI.Run(Function() CStr(UI.Main.i_category_approval_list.Rows(0).Cells(2).Value)))
+        UI.Run(Sub() UI.Main.i_uploaded_category.SelectedItem = "Finance")
+        Assert.Equal({"Budget_1.txt", "Handbook_2.txt"}, UI.Run(Function() UI.Main.i_uploaded_file_list.Items.Cast(Of String).ToArray()))
+        UI.Run(Sub() UI.Main.i_uploaded_file_list.SelectedItem = "Budget_1.txt")
+        Assert.Equal({"Budget.txt", "1,234 Bytes", "Ada"}, UI.Run(Function() {UI.Main.l_original_file_name.Text, UI.Main.l_file_size.Text, UI.Main.l_owner.Text}))
+
+        Dim r = UI.Start(Sub() UI.Click(UI.Main.b_delete_document_2))
+        Assert.StartsWith("Delete File From Web Site|Selected Document:  Budget_1.txt", UI.Answer("Yes"))
+        UI.Wait(r)
+        Assert.Equal({"Handbook_2.txt"}, UI.Run(Function() UI.Main.i_uploaded_file_list.Items.Cast(Of String).ToArray()))
+        Assert.Equal({"Handbook_2.txt"}, XDocument.Load(history).Descendants("File").Select(Function(f) f.Attribute("MDP_Name").Value).ToArray())
+        Assert.Equal({"Budget_1.txt"}, Service.Sql("SELECT file_name FROM obreren_document WHERE ready_to_delete = 'Y'"))
+        Service.Sql("DELETE FROM obreren_document")
+    End Sub
+
+    <Fact>
+    Public Sub Reload_reads_the_categories_again()
+        File.Delete(ProfileFile)
+        UI.LoginBehindLicenceCheck()
+        SharePointLogin(SiteUrl)
+        EnterProfile("Finance", "Title")
+        SaveProfile()
+        File.WriteAllText(ProfileFile, File.ReadAllText(ProfileFile).Replace("<Category>Finance</Category>", "<Category>Legal</Category>"))
+        UI.Run(Sub() UI.Click(UI.Main.b_reload))
+        Assert.Equal({"Legal"}, UI.Run(Function() UI.Main.i_document_category.Items.Cast(Of String).ToArray()))
+
     End Sub
 
     <Fact>

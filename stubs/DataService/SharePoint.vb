@@ -99,7 +99,7 @@ Module SharePoint
             Dim file As String = item.@FileLeafRef
             If file IsNot Nothing Then
                 row.Add(New XAttribute("ows_LinkFilename", file),
-                        New XAttribute("ows_FileRef", item.@ID & ";#" & site_url.TrimStart("/"c) & "/" & list.@Url & "/" & file),
+                        New XAttribute("ows_FileRef", item.@ID & ";#" & (site_url & "/" & list.@Url & "/" & file).TrimStart("/"c)),
                         New XAttribute("ows_DocIcon", Path.GetExtension(file).TrimStart("."c)))
             End If
             rows.Add(row)
