@@ -265,7 +265,27 @@ Public Class ProfileTests
         File.WriteAllText(ProfileFile, File.ReadAllText(ProfileFile).Replace("<Category>Finance</Category>", "<Category>Legal</Category>"))
         UI.Run(Sub() UI.Click(UI.Main.b_reload))
         Assert.Equal({"Legal"}, UI.Run(Function() UI.Main.i_document_category.Items.Cast(Of String).ToArray()))
+    End Sub
 
+    <Fact>
+    Public Sub Saving_a_category_again_replaces_its_profile()
+        File.Delete(ProfileFile)
+        UI.LoginBehindLicenceCheck()
+        SharePointLogin(SiteUrl)
+        EnterProfile("Finance", "Title")
+        SaveProfile()
+        EnterProfile("Finance", "Department")
+        SaveProfile()
+        Dim profile = XDocument.Load(ProfileFile).Descendants("Profile").Single()
+        Assert.Equal({"Department"}, profile.Elements("Column").Select(Function(c) c.Attribute("StaticName").Value).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub FormatToAllXML_leaves_out_the_system_fields()
+        Dim fields = New Xml.XmlDocument()
+        fields.LoadXml("<Fields><Field Name=""Title"" StaticName=""Title"" DisplayName=""Title"" Type=""Text"" /><Field Name=""LinkFilename"" StaticName=""LinkFilename"" DisplayName=""Name"" Type=""Computed"" /><Field Name=""ContentTypeId"" StaticName=""ContentTypeId"" DisplayName=""Content Type ID"" Type=""ContentTypeId"" /></Fields>")
+        Dim result = XElement.Parse(frmMainPage.FormatToAllXML(fields.DocumentElement))
+        Assert.Equal({"Title"}, result.Elements().Select(Function(f) f.Attribute("StaticName").Value).ToArray())
     End Sub
 
     <Fact>
