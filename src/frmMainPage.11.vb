@@ -507,7 +507,7 @@ Partial Public Class frmMainPage
 
     End Sub
 
-    Private Sub b_setup_update_changed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles b_setup_update_changed.Click
+    Private Sub b_setup_update_changed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles b_setup_update_changed.Click, b_setup_update_normal.Click
         Call save_setup()
     End Sub
 

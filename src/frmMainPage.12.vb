@@ -418,7 +418,7 @@ Partial Public Class frmMainPage
         launch_web_page(url)
     End Sub
 
-    Private Sub b_web_site_view_list_Click(sender As System.Object, e As System.EventArgs) Handles b_web_site_view_list.Click
+    Private Sub b_web_site_view_list_Click(sender As System.Object, e As System.EventArgs) Handles b_web_site_view_list.Click, b_web_site_view_list_contributor.Click
         Dim url As String
         url = Me.i_site_id.Text & "|" & Me.i_account_id.Text & "|" & Me.i_account_password.Text & "|/admin/view_list.aspx"
         url = RijndaelSimple.Encrypt(url, RijndaelSimple.passPhrase, RijndaelSimple.saltValue, RijndaelSimple.hashAlgorithm, RijndaelSimple.passwordIterations, RijndaelSimple.initVector, RijndaelSimple.keySize)
@@ -450,7 +450,13 @@ Partial Public Class frmMainPage
     ''' encrypted "site|account|password|/page.aspx" string as its query, "+" written as "!!!!!".
     ''' </summary>
     Private Sub launch_web_page(ByVal url As String)
-        Dim site As String = New Uri(webdata_functions.webdata_url).GetLeftPart(UriPartial.Authority)
-        System.Diagnostics.Process.Start(site & "/?" & Replace(url, "+", "!!!!!"))
+        Dim site As String = New Uri(webdata_functions.webdata_url).GetLeftPart(UriPartial.Authority) & "/?" & Replace(url, "+", "!!!!!")
+        obreren_log(product_id & ", Web Site", site)
+        Try
+            System.Diagnostics.Process.Start(site)
+        Catch ex As Exception
+            obreren_log(product_id & ", Web Site", "Error:  " & ex.ToString)
+            MsgBox("There is a problem opening the web site in the default browser.", MsgBoxStyle.OkOnly, "Web Site Error")
+        End Try
     End Sub
 End Class

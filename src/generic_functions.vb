@@ -277,7 +277,8 @@ Public Class generic_functions
         If Len(folder) = 3 Then
             valid_flag = -1
         End If
-        If InStr(LCase(folder), LCase(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles))) > 0 Then
+        ' A special folder the system doesn't have (an empty path) names no folder.
+        If Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) <> "" AndAlso InStr(LCase(folder), LCase(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles))) > 0 Then
             valid_flag = -1
         End If
         If InStr(LCase(folder), LCase(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData))) > 0 Then

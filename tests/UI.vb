@@ -134,6 +134,14 @@ Public Module UI
         Throw New TimeoutException("no " & GetType(T).Name)
     End Function
 
+    ''' <summary>Answers a message box if one shows within a few seconds.</summary>
+    Public Sub AnswerIfAny()
+        Try
+            Answer(seconds:=3)
+        Catch ex As TimeoutException
+        End Try
+    End Sub
+
     ''' <summary>Waits for a message box, presses the button and returns "title|text".</summary>
     Public Function Answer(Optional ByVal button As String = "OK", Optional ByVal seconds As Integer = 60) As String
         Dim limit = Date.Now.AddSeconds(seconds)

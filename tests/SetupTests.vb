@@ -1,0 +1,108 @@
+Imports System.Diagnostics
+Imports SPCollectorAdmin
+Imports Rijndael = SPCollectorAdmin.MyModule.RijndaelSimple
+
+''' <summary>Help, About, the Setup tab and the Web Site tab.</summary>
+Public Class SetupTests
+
+    ''' <summary>
+    ''' Runs a step that opens a web page and returns the address it handed the browser (the
+    ''' program logs it); a message that the browser could not be started is answered.
+    ''' </summary>
+    Private Shared Function Opened(ByVal b As Control) As String
+        Dim log = Path.Combine(UI.Folder, "OBREREN_Log.csv")
+        Dim before = File.ReadAllLines(log).Length
+        Dim r = UI.Start(Sub() UI.Click(b))
+        UI.AnswerIfAny()
+        UI.Wait(r)
+        Dim line = File.ReadAllLines(log).Skip(before).First(Function(l) l.Contains(", Web Site, http"))
+        Return line.Substring(line.IndexOf(", Web Site, ") + 12)
+    End Function
+
+    Private Shared Function MenuItem(ByVal menu As Integer, ByVal item As Integer) As MenuItem
+        Return UI.Run(Function() UI.Main.Menu.MenuItems(menu).MenuItems(item))
+    End Function
+
+    <Fact>
+    Public Sub Help_contents_has_its_pdf_beside_the_exe_and_says_when_no_viewer_opens_it()
+        UI.Reopen()
+        Assert.True(File.Exists(Path.Combine(UI.Folder, "SPCAHelp.pdf")))
+        Dim contents = MenuItem(1, 0)
+        ' Mono here cannot hand a file to a viewer, so the code's own message shows.
+        Dim r = UI.Start(Sub() contents.PerformClick())
+        Assert.StartsWith("PDF Error|There is a problem loading the PDF help file.", UI.Answer())
+        UI.Wait(r)
+    End Sub
+
+    <Fact>
+    Public Sub About_shows_the_product_version_company_and_description()
+        UI.Reopen()
+        Dim about_item = MenuItem(1, 1)
+        Dim r = UI.Start(Sub() about_item.PerformClick())
+        Dim about = UI.Dialog(Of frmAbout)()
+        Assert.Equal({"Product:  SharePoint Collector Admin", "Version 1.0.0.0", "Company Name:  MyDocumentPublisher"},
+                     UI.Run(Function() {about.l_product_name.Text, about.l_version.Text, about.l_company_name.Text}))
+        Assert.StartsWith("MyDocumentPublisher software suite", UI.Run(Function() about.TextBoxDescription.Text))
+        UI.Run(Sub() about.OKButton.PerformClick())
+        UI.Wait(r)
+    End Sub
+
+    <Fact>
+    Public Sub Validate_folder_selection_refuses_drive_roots_and_system_folders()
+        Dim refused = Function(folder As String) As String
+                          Dim r = UI.Start(Sub() Assert.False(generic_functions.validate_folder_selection(folder)))
+                          Dim message = UI.Answer()
+                          UI.Wait(r)
+                          Return message
+                      End Function
+        Assert.StartsWith("Invalid Folder Selection|The folder you have selected is invalid.", refused("C:\"))
+        refused(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "/profiles")
+        refused("D:\Users\ada\profiles")
+        Assert.True(UI.Run(Function() CBool(generic_functions.validate_folder_selection("/srv/spca-profiles"))))
+    End Sub
+
+    <Fact>
+    Public Sub Save_setup_moves_the_profile_file_to_the_new_folder_and_registers_it()
+        UI.LoginBehindLicenceCheck()
+        Dim old_folder = UI.Run(Function() UI.Main.i_profile_folder.Text)
+        Dim new_folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "spca-profiles-new")).FullName
+        Dim profile_name = "MDPSPCA_100200300_" & Environment.UserName & ".xml"
+        File.Delete(Path.Combine(new_folder, profile_name))
+        File.WriteAllText(Path.Combine(old_folder, profile_name), "<Library />")
+        UI.Run(Sub()
+                   UI.Main.o_tabs.SelectedTab = UI.Main.o_tabs_setup
+                   UI.Main.o_previous_profile_folder.Text = old_folder
+                   UI.Main.i_profile_folder.Text = new_folder
+               End Sub)
+        Assert.True(UI.Run(Function() UI.Main.b_setup_update_changed.Visible))
+        UI.Run(Sub() UI.Click(UI.Main.b_setup_update_changed))
+
+        Assert.True(File.Exists(Path.Combine(new_folder, profile_name)))
+        Assert.False(File.Exists(Path.Combine(old_folder, profile_name)))
+        Assert.Equal(new_folder, XDocument.Load(Path.Combine(UI.Folder, "MDPSPCAconfig.xml")).Descendants("Account").Single(Function(a) a.Element("Site_ID").Value = "100200300").Element("Profile_Folder").Value)
+        Assert.Equal({new_folder}, Service.Sql("SELECT folder FROM obreren_client_folder WHERE folder_type = 'PROFILE' AND client_application = 'SPCA'"))
+
+        Dim r = UI.Start(Sub() UI.Click(UI.Main.b_save_setup))
+        Assert.StartsWith("No Change In Setup Information|", UI.Answer())
+        UI.Wait(r)
+        UI.Run(Sub() UI.Main.i_profile_folder.Text = old_folder)
+        UI.Run(Sub() UI.Click(UI.Main.b_save_setup))
+    End Sub
+
+    <Fact>
+    Public Sub The_web_site_buttons_open_their_pages_with_the_encrypted_login()
+        UI.LoginBehindLicenceCheck()
+        UI.Run(Sub() UI.Main.o_tabs.SelectedTab = UI.Main.o_tabs_web_site)
+        Assert.True(UI.Run(Function() UI.Main.p_web_site_administrator.Visible))
+        Dim pages As New List(Of String)
+        For Each b In UI.Run(Function() New Control() {UI.Main.b_web_site_my_account, UI.Main.b_web_site_account_status, UI.Main.b_web_site_billing, UI.Main.b_web_site_view_list, UI.Main.b_web_site_document_list, UI.Main.b_web_site_myaccount_contributor, UI.Main.b_web_site_account_status_contributor, UI.Main.b_web_site_view_list_contributor})
+            Dim address = Opened(b)
+            Assert.StartsWith(New Uri(Service.Prefix).GetLeftPart(UriPartial.Authority) & "/?", address)
+            Dim plain = Rijndael.Decrypt(address.Substring(address.IndexOf("?") + 1).Replace("!!!!!", "+"), Rijndael.passPhrase, Rijndael.saltValue, Rijndael.hashAlgorithm, Rijndael.passwordIterations, Rijndael.initVector, Rijndael.keySize)
+            Dim parts = plain.Split("|"c)
+            Assert.Equal({"100200300", "admin@example.com", "secret1"}, parts.Take(3).ToArray())
+            pages.Add(parts(3))
+        Next
+        Assert.Equal({"/myaccount.aspx", "/admin/account_status.aspx", "/admin/billing.aspx", "/admin/view_list.aspx", "/admin/document.aspx", "/myaccount.aspx", "/admin/account_status.aspx", "/admin/view_list.aspx"}, pages)
+    End Sub
+End Class
