@@ -42,13 +42,49 @@ Partial Public Class frmMainPage
     End Sub
 
     ''' <summary>
-    ''' Any change to the profile folder marks the setup as unsaved and shows the "changed" image.
+    ''' Any change to the profile folder or the Box.com settings marks the setup as unsaved and shows the "changed" image.
     ''' </summary>
-    Private Sub i_profile_folder_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles i_profile_folder.TextChanged
+    Private Sub i_profile_folder_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles i_profile_folder.TextChanged, o_box_login.TextChanged, o_box_password.TextChanged, o_box_api_key.TextChanged, o_box_authorization_ticket.TextChanged
         o_setup_has_changed.Checked = True
         b_save_setup.BackColor = generic_functions.button_background_updated
         b_setup_update_changed.Visible = True
         b_setup_update_normal.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' The Box.com settings and their validation are usable only while the Box.com account is
+    ''' chosen; the choice is part of the setup.
+    ''' </summary>
+    Private Sub i_use_my_box_account_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles i_use_my_box_account.CheckedChanged
+        For Each box_control As Control In {l_box_api_key, o_box_api_key, l_box_login, o_box_login, l_box_password, o_box_password, b_box_account_validation, l_box_validation, l_box_validation_status}
+            box_control.Enabled = i_use_my_box_account.Checked
+        Next
+        i_profile_folder_TextChanged(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' Validates the Box.com account with the entered settings and shows what comes back: the
+    ''' ticket, the disk space, the MyDocPublisher folder and its files.
+    ''' </summary>
+    Private Sub b_box_account_validation_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles b_box_account_validation.Click
+        box_api_key = o_box_api_key.Text
+        box_login = o_box_login.Text
+        box_password = o_box_password.Text
+        box_authorization_ticket = o_box_authorization_ticket.Text
+        box_mydocpublisher_folder_id = ""
+        box_account_invalid_sw = 0
+        o_box_account_files.Items.Clear()
+        BoxSync.GetFolderStructureApp.Program.Main()
+        If box_error_sw = 0 And box_account_invalid_sw = 0 And box_finished_authentication_in_progress = 0 Then
+            o_box_authorization_ticket.Text = box_authorization_ticket
+            o_box_account_disk_available.Text = box_account_disk_available
+            o_box_account_disk_used.Text = box_account_disk_used
+            o_box_mydocpublisher_folder_id.Text = box_mydocpublisher_folder_id
+            l_box_validation_status.Text = "Validation Successful"
+        Else
+            o_box_authorization_ticket.Text = ""
+            l_box_validation_status.Text = "Validation Failed"
+        End If
     End Sub
 
     ''' <summary>

@@ -9,13 +9,15 @@ Imports Mono.Data.Sqlite
 Public Module Service
     Private server As Process
     Public Property Prefix As String
+    Public ReadOnly Property BoxFolder As String = Path.Combine(Path.GetTempPath(), "spca-box-" & Process.GetCurrentProcess().Id)
     Public ReadOnly Property DbFile As String = Path.Combine(Path.GetTempPath(), "spca-tests-" & Process.GetCurrentProcess().Id & ".db")
 
     Public Sub EnsureStarted()
         If server IsNot Nothing Then Return
         Dim port As Integer = 18000 + Process.GetCurrentProcess().Id Mod 1000
         Prefix = "http://127.0.0.1:" & port & "/"
-        Environment.SetEnvironmentVariable("SPCA_WEBDATA_URL", prefix & "dbquery/dbquery_mdp.aspx")
+        Environment.SetEnvironmentVariable("SPCA_WEBDATA_URL", Prefix & "dbquery/dbquery_mdp.aspx")
+        Environment.SetEnvironmentVariable("SPCA_BOX_FOLDER", BoxFolder)
         File.Delete(DbFile)
         server = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(UI.Folder, "DataService.exe") & """ " & prefix & " """ & DbFile & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Dim log As TextWriter = TextWriter.Synchronized(File.CreateText(Path.Combine(UI.Folder, "dataservice.log")))
