@@ -262,7 +262,7 @@ Partial Public Class frmMainPage
                                 ' The base is normalised and given a trailing separator so the
                                 ' StartsWith test below matches only on a folder boundary. For
                                 ' example, "c:\docs\" does not prefix "c:\docs2\a.txt".
-                                Dim base_full_path As String = Path.GetFullPath(sp_file_path)
+                                Dim base_full_path As String = Path.GetFullPath(Path.Combine(sp_file_path, "."))
                                 If Not base_full_path.EndsWith(Path.DirectorySeparatorChar.ToString()) Then
                                     base_full_path = base_full_path & Path.DirectorySeparatorChar
                                 End If

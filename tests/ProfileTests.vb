@@ -268,6 +268,23 @@ Public Class ProfileTests
     End Sub
 
     <Fact>
+    Public Sub Download_saves_the_chosen_items_file()
+        UI.LoginBehindLicenceCheck()
+        SharePointLogin(SiteUrl)
+        UI.Run(Sub() UI.Control(Of ListBox)("i_sp_list").SelectedIndex = 1)
+        ' The program saves under c:\, a folder the run makes beside the program here.
+        Directory.CreateDirectory(Path.Combine(UI.Folder, "c:"))
+        File.Delete(Path.Combine(UI.Folder, "c:", "Handbook.txt"))
+        UI.Run(Sub()
+                   Dim grid = UI.Control(Of DataGridView)("o_list_content")
+                   grid.ClearSelection()
+                   grid.Rows(1).Selected = True
+                   UI.Click(UI.Main.b_download_file)
+               End Sub)
+        Assert.Equal("The staff handbook.", File.ReadAllText(Path.Combine(UI.Folder, "c:", "Handbook.txt")))
+    End Sub
+
+    <Fact>
     Public Sub Saving_a_category_again_replaces_its_profile()
         File.Delete(ProfileFile)
         UI.LoginBehindLicenceCheck()
