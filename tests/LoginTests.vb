@@ -106,4 +106,17 @@ Public Class LoginTests
         Assert.False(UI.Run(Function() UI.Main.b_deactivate_2.Visible))
         Service.Sql("DELETE FROM obreren_license")
     End Sub
+    <Fact>
+    Public Sub After_a_granted_licence_frmDemo_shows_its_type_and_expiry()
+        UI.Reopen()
+        Dim r = UI.Start(Sub()
+                             generic_functions.license_type = "TRIAL"
+                             generic_functions.license_expiration_date = New Date(2027, 1, 14)
+                             SPCollectorAdmin.My.MyProject.Forms.frmDemo.ShowDialog()
+                         End Sub)
+        Dim demo = UI.Dialog(Of frmDemo)()
+        Assert.Equal({"License Type:  TRIAL", "License Expires:  " & New Date(2027, 1, 14).ToString("d")}, UI.Run(Function() {demo.l_license_type.Text, demo.l_license_expiration_date.Text}))
+        UI.Run(Sub() demo.OKButton.PerformClick())
+        UI.Wait(r)
+    End Sub
 End Class
