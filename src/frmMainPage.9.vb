@@ -13,14 +13,12 @@ Partial Public Class frmMainPage
         Dim _temp_name_temp As String = ""
         Dim _temp_AAID_temp As String = ""
         Dim _temp_account_password_temp As String = ""
-        ' Every tab is removed and only the login tab is added back, so another site's profiles
+        ' Every tab but the login tab (which holds this box) is removed, so another site's profiles
         ' can't be edited until its SharePoint login succeeds. sp_login restores the other tabs.
         o_tabs.TabPages.Remove(profiles_tab)
         o_tabs.TabPages.Remove(delete_tab)
         o_tabs.TabPages.Remove(setup_tab)
         o_tabs.TabPages.Remove(web_site_tab)
-        o_tabs.TabPages.Remove(login_tab)
-        o_tabs.TabPages.Add(login_tab)
         l_account_info.Visible = False
         l_name.Visible = False
         i_name.Visible = False
