@@ -1,4 +1,3 @@
-Imports System.Diagnostics
 Imports SPCollectorAdmin
 Imports Rijndael = SPCollectorAdmin.MyModule.RijndaelSimple
 
