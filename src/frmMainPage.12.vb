@@ -453,7 +453,12 @@ Partial Public Class frmMainPage
         Dim site As String = New Uri(webdata_functions.webdata_url).GetLeftPart(UriPartial.Authority) & "/?" & Replace(url, "+", "!!!!!")
         obreren_log(product_id & ", Web Site", site)
         Try
-            System.Diagnostics.Process.Start(site)
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                ' Mono's shell execute can't open an address itself: xdg-open hands it to the default browser.
+                System.Diagnostics.Process.Start("xdg-open", Chr(34) & site & Chr(34))
+            Else
+                System.Diagnostics.Process.Start(site)
+            End If
         Catch ex As Exception
             obreren_log(product_id & ", Web Site", "Error:  " & ex.ToString)
             MsgBox("There is a problem opening the web site in the default browser.", MsgBoxStyle.OkOnly, "Web Site Error")

@@ -5,17 +5,19 @@ Imports Rijndael = SPCollectorAdmin.MyModule.RijndaelSimple
 Public Class SetupTests
 
     ''' <summary>
-    ''' Runs a step that opens a web page and returns the address it handed the browser (the
-    ''' program logs it); a message that the browser could not be started is answered.
+    ''' Runs a step that opens a web page and returns the address xdg-open handed the browser: the
+    ''' browser named here is a shell that writes the address it is given to a file.
     ''' </summary>
     Private Shared Function Opened(ByVal b As Control) As String
-        Dim log = Path.Combine(UI.Folder, "OBREREN_Log.csv")
-        Dim before = File.ReadAllLines(log).Length
-        Dim r = UI.Start(Sub() UI.Click(b))
-        UI.AnswerIfAny()
-        UI.Wait(r)
-        Dim line = File.ReadAllLines(log).Skip(before).First(Function(l) l.Contains(", Web Site, http"))
-        Return line.Substring(line.IndexOf(", Web Site, ") + 12)
+        Dim opened_file = Path.Combine(Path.GetTempPath(), "spca-browser.txt")
+        File.Delete(opened_file)
+        Environment.SetEnvironmentVariable("BROWSER", "sh -c echo${IFS}""$0"">" & opened_file & " %s")
+        UI.Run(Sub() UI.Click(b))
+        For i As Integer = 1 To 100
+            If File.Exists(opened_file) AndAlso File.ReadAllText(opened_file).EndsWith(vbLf) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Return File.ReadAllText(opened_file).Trim()
     End Function
 
     Private Shared Function MenuItem(ByVal menu As Integer, ByVal item As Integer) As MenuItem
