@@ -43,6 +43,23 @@ Public Class LoginTests
     End Sub
 
     <Fact>
+    Public Sub Webdata_comes_back_with_no_rows_when_nothing_answers_at_its_address()
+        Dim url = webdata_functions.webdata_url
+        EnterCredentials("secret1")
+        Try
+            webdata_functions.webdata_url = "http://127.0.0.1:1/dbquery/dbquery_mdp.aspx"
+            webdata_functions.webdata_rowcnt = 1
+            UI.Run(Sub()
+                       webdata_functions.webdata_sql = "SELECT * from obreren_site"
+                       SPCollectorAdmin.My.MyProject.Forms.webdata.ShowDialog()
+                   End Sub)
+            Assert.Equal(0, webdata_functions.webdata_rowcnt)
+        Finally
+            webdata_functions.webdata_url = url
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub An_active_system_lockout_message_blocks_the_login()
         Service.Sql("INSERT INTO obreren_user_message (site_id, message, user_lockout) VALUES ('SYSTEM', 'Down for maintenance', 'Y')")
         Try

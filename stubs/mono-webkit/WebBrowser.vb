@@ -88,7 +88,7 @@ Namespace Mono.WebKit
                 Using reader As New StreamReader(ex.Response.GetResponseStream())
                     Return reader.ReadToEnd()
                 End Using
-            Catch ex As Exception
+            Catch ex As System.Exception
                 Return "The page cannot be displayed: " & ex.Message
             End Try
         End Function
