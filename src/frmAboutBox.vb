@@ -52,7 +52,7 @@ Partial Public NotInheritable Class frmAbout
     ''' Opens the site in the user's default browser.
     ''' </summary>
     Private Sub Label1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1.Click
-        System.Diagnostics.Process.Start("http://www.ixsavik.com")
+        generic_functions.open_in_default_program("http://www.ixsavik.com")
     End Sub
 
     Private Sub TextBoxDescription_TextChanged(sender As Object, e As EventArgs) Handles TextBoxDescription.TextChanged

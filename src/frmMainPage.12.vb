@@ -351,12 +351,12 @@ Partial Public Class frmMainPage
     End Sub
 
     Private Sub b_send_password_2_Click(sender As System.Object, e As System.EventArgs) Handles b_send_password_2.Click, b_send_password.Click, bb_request_my_account.Click
-        If webdata_functions.webdata_url = "http://www.app-portal.example/dbquery/dbquery_mdp.aspx" Then
+        If webdata_functions.webdata_url = webdata_functions.webdata_url_builtin Then
             If Me.i_account_id.Text <> "" Then
                 If Me.i_site_id.Text = "802682405" Or Me.i_site_id.Text = "741291070" Then
-                    System.Diagnostics.Process.Start("http://www.app-portal.example/senddemoaccount.aspx")
+                    open_in_default_program("http://www.app-portal.example/senddemoaccount.aspx")
                 Else
-                    System.Diagnostics.Process.Start(Chr(34) & "http://www.app-portal.example/sendpw.aspx?b_submit=Y&email_address=" & Uri.EscapeDataString(Me.i_account_id.Text) & Chr(34))
+                    open_in_default_program("http://www.app-portal.example/sendpw.aspx?b_submit=Y&email_address=" & Uri.EscapeDataString(Me.i_account_id.Text))
                 End If
             Else
                 MsgBox("To request your password, you must enter a valid PriveLio email Address.", vbCritical + vbSystemModal + vbQuestion, "Email Address Required")
@@ -367,8 +367,8 @@ Partial Public Class frmMainPage
     End Sub
 
     Private Sub bb_request_demo_account_Click(sender As System.Object, e As System.EventArgs) Handles bb_request_demo_account.Click
-        If webdata_functions.webdata_url = "http://www.app-portal.example/dbquery/dbquery_mdp.aspx" Then
-            System.Diagnostics.Process.Start("http://www.app-portal.example/senddemoaccount.aspx")
+        If webdata_functions.webdata_url = webdata_functions.webdata_url_builtin Then
+            open_in_default_program("http://www.app-portal.example/senddemoaccount.aspx")
         Else
             MsgBox("In development mode.")
         End If
@@ -451,14 +451,8 @@ Partial Public Class frmMainPage
     ''' </summary>
     Private Sub launch_web_page(ByVal url As String)
         Dim site As String = New Uri(webdata_functions.webdata_url).GetLeftPart(UriPartial.Authority) & "/?" & Replace(url, "+", "!!!!!")
-        obreren_log(product_id & ", Web Site", site)
         Try
-            If Environment.OSVersion.Platform = PlatformID.Unix Then
-                ' Mono's shell execute can't open an address itself: xdg-open hands it to the default browser.
-                System.Diagnostics.Process.Start("xdg-open", Chr(34) & site & Chr(34))
-            Else
-                System.Diagnostics.Process.Start(site)
-            End If
+            open_in_default_program(site)
         Catch ex As Exception
             obreren_log(product_id & ", Web Site", "Error:  " & ex.ToString)
             MsgBox("There is a problem opening the web site in the default browser.", MsgBoxStyle.OkOnly, "Web Site Error")

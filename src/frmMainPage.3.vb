@@ -121,17 +121,13 @@ Partial Public Class frmMainPage
     End Sub
     Private Sub menuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim v As String
-        Dim myProcess As System.Diagnostics.Process
 
 
         v = sender.text.ToString
         Select Case v
             Case "&Help Contents"
                 Try
-                    myProcess = New System.Diagnostics.Process
-                    myProcess.StartInfo.FileName = "SPCAHelp.pdf"
-                    myProcess.StartInfo.WindowStyle = ProcessWindowStyle.Normal
-                    myProcess.Start()
+                    generic_functions.open_in_default_program(Path.Combine(Application.StartupPath, "SPCAHelp.pdf"))
                 Catch ex As Exception
                     generic_functions.obreren_log(generic_functions.product_id + ", Menu Help", "Error(56):  " & ex.ToString)
                     MsgBox("There is a problem loading the PDF help file.  This may be due to the fact that Adobe Acrobat Reader is not installed.  Please select the HTML version.", MsgBoxStyle.OkOnly, "PDF Error")

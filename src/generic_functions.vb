@@ -560,4 +560,16 @@ Public Class generic_functions
         End Try
 
     End Sub
+
+    ''' <summary>
+    ''' Opens a document or an address in the user's default program. Mono's shell execute can't
+    ''' open one itself, so on Unix xdg-open is handed it.
+    ''' </summary>
+    Public Shared Sub open_in_default_program(ByVal target As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            System.Diagnostics.Process.Start("xdg-open", Chr(34) & target & Chr(34))
+        Else
+            System.Diagnostics.Process.Start(target)
+        End If
+    End Sub
 End Class

@@ -203,7 +203,8 @@ End Class
 
 Public Class webdata_functions
     Public Shared webdata_output As String
-    Public Shared webdata_url = If(Environment.GetEnvironmentVariable("SPCA_WEBDATA_URL"), "http://www.dataservice.example/dbquery/dbquery_mdp.aspx")
+    Public Const webdata_url_builtin As String = "http://www.dataservice.example/dbquery/dbquery_mdp.aspx"
+    Public Shared webdata_url = If(Environment.GetEnvironmentVariable("SPCA_WEBDATA_URL"), webdata_url_builtin)
     Public Shared webdata_zone As String
     Public Shared webdata_sql As String
     Public Shared webdata_input As String

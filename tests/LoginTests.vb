@@ -44,7 +44,6 @@ Public Class LoginTests
 
     <Fact>
     Public Sub Webdata_comes_back_with_no_rows_when_nothing_answers_at_its_address()
-        Dim url = webdata_functions.webdata_url
         EnterCredentials("secret1")
         Try
             webdata_functions.webdata_url = "http://127.0.0.1:1/dbquery/dbquery_mdp.aspx"
@@ -55,7 +54,7 @@ Public Class LoginTests
                    End Sub)
             Assert.Equal(0, webdata_functions.webdata_rowcnt)
         Finally
-            webdata_functions.webdata_url = url
+            webdata_functions.webdata_url = Environment.GetEnvironmentVariable("SPCA_WEBDATA_URL")
         End Try
     End Sub
 

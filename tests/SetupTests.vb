@@ -5,14 +5,18 @@ Imports Rijndael = SPCollectorAdmin.MyModule.RijndaelSimple
 Public Class SetupTests
 
     ''' <summary>
-    ''' Runs a step that opens a web page and returns the address xdg-open handed the browser: the
-    ''' browser named here is a shell that writes the address it is given to a file.
+    ''' Runs a step that opens a page or a document and returns what xdg-open handed the browser:
+    ''' the browser named here is a shell that writes what it is given to a file.
     ''' </summary>
     Private Shared Function Opened(ByVal b As Control) As String
+        Return Opened(Sub() UI.Click(b))
+    End Function
+
+    Private Shared Function Opened(ByVal step_action As Action) As String
         Dim opened_file = Path.Combine(Path.GetTempPath(), "spca-browser.txt")
         File.Delete(opened_file)
         Environment.SetEnvironmentVariable("BROWSER", "sh -c echo${IFS}""$0"">" & opened_file & " %s")
-        UI.Run(Sub() UI.Click(b))
+        UI.Run(step_action)
         For i As Integer = 1 To 100
             If File.Exists(opened_file) AndAlso File.ReadAllText(opened_file).EndsWith(vbLf) Then Exit For
             Threading.Thread.Sleep(100)
@@ -25,14 +29,40 @@ Public Class SetupTests
     End Function
 
     <Fact>
-    Public Sub Help_contents_has_its_pdf_beside_the_exe_and_says_when_no_viewer_opens_it()
+    Public Sub Help_contents_the_about_label_and_the_request_buttons_hand_their_page_to_the_browser()
         UI.Reopen()
-        Assert.True(File.Exists(Path.Combine(UI.Folder, "SPCAHelp.pdf")))
         Dim contents = MenuItem(1, 0)
-        ' Mono here cannot hand a file to a viewer, so the code's own message shows.
-        Dim r = UI.Start(Sub() contents.PerformClick())
-        Assert.StartsWith("PDF Error|There is a problem loading the PDF help file.", UI.Answer())
+        Dim help_file = Path.Combine(UI.Folder, "SPCAHelp.pdf")
+        Assert.True(File.Exists(help_file))
+        Assert.Equal(help_file, Opened(Sub() contents.PerformClick()))
+
+        Dim about_item = MenuItem(1, 1)
+        Dim r = UI.Start(Sub() about_item.PerformClick())
+        Dim about = UI.Dialog(Of frmAbout)()
+        Assert.Equal("http://www.ixsavik.com", Opened(about.Label1))
+        UI.Run(Sub() about.OKButton.PerformClick())
         UI.Wait(r)
+
+        webdata_functions.webdata_url = webdata_functions.webdata_url_builtin
+        Try
+            UI.Run(Sub() UI.Main.i_account_id.Text = "ada+1@example.com")
+            Dim buttons = UI.Run(Function() New Control() {UI.Main.bb_request_my_account, UI.Main.b_send_password, UI.Main.b_send_password_2, UI.Main.bb_request_demo_account})
+            For Each b In buttons.Take(3)
+                Assert.Equal("http://www.app-portal.example/sendpw.aspx?b_submit=Y&email_address=ada%2B1%40example.com", Opened(b))
+            Next
+            Assert.Equal("http://www.app-portal.example/senddemoaccount.aspx", Opened(buttons(3)))
+            For Each demo_site In {"802682405", "741291070"}
+                UI.Run(Sub() UI.Main.i_site_id.Text = demo_site)
+                Assert.Equal("http://www.app-portal.example/senddemoaccount.aspx", Opened(buttons(2)))
+            Next
+
+            UI.Run(Sub() UI.Main.i_account_id.Text = "")
+            r = UI.Start(Sub() UI.Click(buttons(2)))
+            Assert.StartsWith("Email Address Required|", UI.Answer())
+            UI.Wait(r)
+        Finally
+            webdata_functions.webdata_url = Environment.GetEnvironmentVariable("SPCA_WEBDATA_URL")
+        End Try
     End Sub
 
     <Fact>
