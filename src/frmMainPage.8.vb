@@ -340,10 +340,14 @@ Partial Public Class frmMainPage
 
     Private Sub i_site_id_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles i_site_id.LostFocus, i_account_id.LostFocus, i_account_password.LostFocus
         If o_login_credentials_changed.Checked = True Then
-            o_tabs.TabPages.Remove(profiles_tab)
-            o_tabs.TabPages.Remove(delete_tab)
-            o_tabs.TabPages.Remove(setup_tab)
-            o_tabs.TabPages.Remove(web_site_tab)
+            ' The tabs go once the focus has moved: Mono's TabControl can't take their removal
+            ' while the focus moves between two controls of the selected tab.
+            BeginInvoke(New MethodInvoker(Sub()
+                                              o_tabs.TabPages.Remove(profiles_tab)
+                                              o_tabs.TabPages.Remove(delete_tab)
+                                              o_tabs.TabPages.Remove(setup_tab)
+                                              o_tabs.TabPages.Remove(web_site_tab)
+                                          End Sub))
             l_account_info.Visible = False
             l_name.Visible = False
             i_name.Visible = False

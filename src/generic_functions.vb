@@ -165,10 +165,6 @@ Public Class generic_functions
     'routine to get the site name, user id and password of a site
     '**************************************************************************************************
     Public Shared Sub get_user_id_and_password(ByVal sid, ByRef site_name, ByRef uid, ByRef upwd)
-        Dim m_SiteID As String = ""
-        Dim m_SiteName As String = ""
-        Dim m_WebdataUserID As String = ""
-        Dim m_WebdataPassword As String = ""
 
         Try
             Dim xmldoc As New Xml.XmlDocument
@@ -179,6 +175,11 @@ Public Class generic_functions
             xmlnodelist = xmldoc.GetElementsByTagName("Account")
 
             For Each xmlnode In xmlnodelist
+                ' Each Account's values start empty, so one without credentials takes none.
+                Dim m_SiteID As String = ""
+                Dim m_SiteName As String = ""
+                Dim m_WebdataUserID As String = ""
+                Dim m_WebdataPassword As String = ""
                 For i = 0 To xmlnode.ChildNodes.Count - 1
                     If xmlnode.ChildNodes.Item(i).Name.ToString = "Site_ID" Then m_SiteID = xmlnode.ChildNodes.Item(i).InnerText
                     If xmlnode.ChildNodes.Item(i).Name.ToString = "Site_Name" Then m_SiteName = xmlnode.ChildNodes.Item(i).InnerText

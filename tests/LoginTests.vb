@@ -74,7 +74,7 @@ Public Class LoginTests
     <Fact>
     Public Sub Choosing_a_site_fills_its_account_or_says_there_is_none()
         Dim cfg = Path.Combine(UI.Folder, "MDPSPCAconfig.xml")
-        File.WriteAllText(cfg, "<Configuration><Account><Site_ID>8</Site_ID></Account><Account><Site_ID>7</Site_ID><Site_Name>Seven</Site_Name><User_ID>" & Rijndael.Encrypt("a@b.c", Rijndael.passPhrase, Rijndael.saltValue, Rijndael.hashAlgorithm, Rijndael.passwordIterations, Rijndael.initVector, Rijndael.keySize) & "</User_ID><User_Password>" & Rijndael.Encrypt("pw7", Rijndael.passPhrase, Rijndael.saltValue, Rijndael.hashAlgorithm, Rijndael.passwordIterations, Rijndael.initVector, Rijndael.keySize) & "</User_Password></Account></Configuration>")
+        File.WriteAllText(cfg, "<Configuration><Account><Site_ID>7</Site_ID><Site_Name>Seven</Site_Name><User_ID>" & Rijndael.Encrypt("a@b.c", Rijndael.passPhrase, Rijndael.saltValue, Rijndael.hashAlgorithm, Rijndael.passwordIterations, Rijndael.initVector, Rijndael.keySize) & "</User_ID><User_Password>" & Rijndael.Encrypt("pw7", Rijndael.passPhrase, Rijndael.saltValue, Rijndael.hashAlgorithm, Rijndael.passwordIterations, Rijndael.initVector, Rijndael.keySize) & "</User_Password></Account><Account><Site_ID>8</Site_ID></Account></Configuration>")
         UI.Reopen()
         UI.Run(Sub() UI.Main.i_site_id.SelectedItem = "7")
         Assert.Equal({"a@b.c", "pw7", "Seven"}, UI.Run(Function() {UI.Main.i_account_id.Text, UI.Main.i_account_password.Text, UI.Main.l_site_name.Text}))
@@ -95,14 +95,23 @@ Public Class LoginTests
     End Sub
 
     <Fact>
-    Public Sub Changing_the_account_after_login_hides_the_other_tabs()
+    Public Sub Changing_the_account_after_login_and_moving_on_hides_the_other_tabs()
         UI.LoginBehindLicenceCheck()
         Assert.Contains("o_tabs_profiles", UI.TabNames())
         UI.Run(Sub()
-                   UI.Main.i_account_id.Text = "someone@example.com"
-                   UI.Raise(UI.Main.i_account_id, "OnLostFocus")
+                   UI.Main.o_tabs.SelectedTab = UI.Main.o_tabs_login
+                   UI.Main.i_account_id.Focus()
                End Sub)
+        UI.Run(Sub() UI.Main.i_account_id.Text = "someone@example.com")
+        UI.Run(Sub() UI.Main.i_account_password.Focus())
         Assert.Equal({"o_tabs_login"}, UI.TabNames())
+        ' The program goes on answering: the next field takes a change and the focus again.
+        UI.Run(Sub()
+                   UI.Main.i_account_password.Text = "other1"
+                   UI.Main.i_site_id.Focus()
+               End Sub)
+        Assert.True(UI.Run(Function() UI.Main.i_site_id.Focused))
+        Assert.False(UI.Run(Function() UI.Main.i_name.Visible))
     End Sub
 
     <Fact>
