@@ -92,7 +92,7 @@ Partial Public Class frmMainPage
         ' Upper bounds are inclusive, so each array holds rows 0 to 100 (101 profiles) and
         ' column_array up to 101 columns per profile. source_max stops meaning the bound once it
         ' is reset to -1 below.
-        ReDim site_array(source_max, 7)
+        ReDim site_array(source_max, 8)
         ReDim filter_array(source_max, 2, 5)
         ReDim column_array(source_max, 100, 3)
         ReDim credentials_array(source_max, 4)
@@ -299,6 +299,14 @@ Partial Public Class frmMainPage
                                                     site_array(source_max, 6) = i_list
                                                 End If
 
+                                                If node.ChildNodes.Item(x).Name.ToString = "Actual_List" Then
+                                                    site_array(source_max, 7) = node.ChildNodes.Item(x).InnerText
+                                                End If
+
+                                                If node.ChildNodes.Item(x).Name.ToString = "Document_Removal" Then
+                                                    site_array(source_max, 8) = node.ChildNodes.Item(x).InnerText
+                                                End If
+
                                                 Select Case node.ChildNodes.Item(x).Name.ToString
 
                                                     Case "Credentials"
@@ -438,6 +446,7 @@ Partial Public Class frmMainPage
                                                     'Write the accepted elements in the order that they are specified in the "standard" profile structure.
                                                     history_xmlwriter.WriteElementString("Site", site_array(source_max, 0))
                                                     history_xmlwriter.WriteElementString("List", site_array(source_max, 1))
+                                                    history_xmlwriter.WriteElementString("Actual_List", site_array(source_max, 7))
 
                                                     history_xmlwriter.WriteElementString("Category", site_array(source_max, 2))
 
@@ -448,6 +457,7 @@ Partial Public Class frmMainPage
                                                     history_xmlwriter.WriteElementString("Source", site_array(source_max, 3))
                                                     history_xmlwriter.WriteElementString("View_Name", site_array(source_max, 5))
                                                     history_xmlwriter.WriteElementString("View_GUID", site_array(source_max, 6))
+                                                    history_xmlwriter.WriteElementString("Document_Removal", site_array(source_max, 8))
 
                                                     'Write the Credential attributes.
                                                     history_xmlwriter.WriteStartElement("Credentials")

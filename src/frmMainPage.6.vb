@@ -486,6 +486,9 @@ Partial Public Class frmMainPage
         Dim x_column2_value As String = ""
         Dim x_column2_reset_value As String = ""
 
+        ' Setting an earlier Profile's list or view below clears the category box, so the
+        ' category chosen when this began is the one compared.
+        Dim chosen_category As String = i_document_category.Text
 
         Try
 
@@ -581,7 +584,7 @@ Partial Public Class frmMainPage
 
                     If text_label = GetValuefromSelected(i_sp_list.SelectedItem, "Title") Then
                         ' verify the doc category so we pick up the correct profile when there are multiple / profiles exist for a web part
-                        If doc_category = i_document_category.Text Then
+                        If doc_category = chosen_category Then
                             i_column_filter_name_1_select.Text = x_column1_name
                             i_column_filter_operator_1_select.Text = x_column1_operator
                             i_column_filter_value_1_select.Text = x_column1_value

@@ -68,49 +68,92 @@ Public Class ProfileTests
         Return UI.Run(Function() UI.Main.i_column_names.SelectedItems.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(n) n).ToArray())
     End Function
 
-    <Fact>
-    Public Sub Choosing_a_category_brings_back_its_saved_profile()
-        File.Delete(ProfileFile)
-        UI.LoginBehindLicenceCheck()
-        SharePointLogin(SiteUrl)
+    ''' <summary>The view and both filters: view, then name, operator, value and reset of each filter.</summary>
+    Private Shared Property ViewAndFilters As String()
+        Get
+            Return UI.Run(Function() {UI.Main.i_view_name.Text,
+                                      UI.Main.i_column_filter_name_1_select.Text, UI.Main.i_column_filter_operator_1_select.Text, UI.Main.i_column_filter_value_1_select.Text, UI.Main.i_column_filter_reset_1_select.Text,
+                                      UI.Main.i_column_filter_name_2_select.Text, UI.Main.i_column_filter_operator_2_select.Text, UI.Main.i_column_filter_value_2_select.Text, UI.Main.i_column_filter_reset_2_select.Text})
+        End Get
+        Set(ByVal values As String())
+            UI.Run(Sub()
+                       UI.Main.i_view_name.Text = values(0)
+                       UI.Main.i_column_filter_name_1_select.Text = values(1)
+                       UI.Main.i_column_filter_operator_1_select.Text = values(2)
+                       UI.Main.i_column_filter_value_1_select.Text = values(3)
+                       UI.Main.i_column_filter_reset_1_select.Text = values(4)
+                       UI.Main.i_column_filter_name_2_select.Text = values(5)
+                       UI.Main.i_column_filter_operator_2_select.Text = values(6)
+                       UI.Main.i_column_filter_value_2_select.Text = values(7)
+                       UI.Main.i_column_filter_reset_2_select.Text = values(8)
+                   End Sub)
+        End Set
+    End Property
+
+    ''' <summary>Two profiles of the library with their own views, columns, filters and removal flags.</summary>
+    Private Shared ReadOnly finance_filters As String() = {"By Department", "Department", "Equal", "Finance", "", "Title", "Like", "Bud", "Old"}
+    Private Shared ReadOnly hr_filters As String() = {"All Documents", "Title", "Not Equal", "Draft", "", "Department", "Equal", "HR", "Gone"}
+
+    Private Shared Sub SaveFinanceAndHR()
+        UI.Run(Sub() UI.Control(Of ListBox)("i_sp_list").SelectedIndex = 1)
+        ViewAndFilters = finance_filters
         EnterProfile("Finance", "Title", "Department")
+        ViewAndFilters = finance_filters
         SaveProfile()
+        ViewAndFilters = hr_filters
         EnterProfile("HR", "Title")
+        ViewAndFilters = hr_filters
         UI.Run(Sub() UI.Main.i_delete_on_removal.Checked = True)
         SaveProfile()
+    End Sub
 
-        UI.Run(Sub() UI.Main.i_document_category.SelectedItem = "Finance")
-        Assert.Equal({"Department", "Title"}, SelectedColumns())
-        Assert.False(UI.Run(Function() UI.Main.i_delete_on_removal.Checked))
-        UI.Run(Sub() UI.Main.i_document_category.SelectedItem = "HR")
-        Assert.Equal({"Title"}, SelectedColumns())
-        Assert.True(UI.Run(Function() UI.Main.i_delete_on_removal.Checked))
-        Assert.Equal({"Shared Documents", "All Documents"}, UI.Run(Function() {UI.Control(Of ListBox)("i_sp_list").Text, UI.Main.i_view_name.Text}))
+    Private Shared Sub AssertRestored(ByVal category As String)
+        UI.Run(Sub() UI.Main.i_document_category.SelectedItem = category)
+        Assert.Equal(If(category = "HR", hr_filters, finance_filters), ViewAndFilters)
+        Assert.Equal(If(category = "HR", {"Title"}, {"Department", "Title"}), SelectedColumns())
+        Assert.Equal(category = "HR", UI.Run(Function() UI.Main.i_delete_on_removal.Checked))
+        Assert.Equal("Shared Documents", UI.Run(Function() UI.Control(Of ListBox)("i_sp_list").Text))
     End Sub
 
     <Fact>
-    Public Sub Delete_profile_marks_its_documents_and_rewrites_the_profile_file_without_it()
+    Public Sub Choosing_a_category_brings_back_its_saved_profile_whole()
+        File.Delete(ProfileFile)
+        UI.LoginBehindLicenceCheck()
+        SharePointLogin(SiteUrl)
+        SaveFinanceAndHR()
+        For Each category In {"Finance", "HR", "Finance"}
+            AssertRestored(category)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Delete_profile_marks_its_documents_and_keeps_the_other_profiles_whole()
         File.Delete(ProfileFile)
         Service.Sql("DELETE FROM obreren_document")
         Dim uploads = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "spc-uploads")).FullName
         Service.Sql("DELETE FROM obreren_client_folder")
         Service.Sql("INSERT INTO obreren_client_folder (site_id, computer_id, security_id, folder, folder_type, client_application) VALUES ('100200300', '" & Environment.MachineName & "', '" & Environment.UserName & "', '" & uploads & "', 'DOCUMENT', 'SPC')")
-        Service.Sql("INSERT INTO obreren_document (site_id, category_name, file_name) VALUES ('100200300', 'Finance', 'Budget.txt'), ('100200300', 'HR', 'Handbook.txt')")
+        Service.Sql("INSERT INTO obreren_document (site_id, category_name, file_name) VALUES ('100200300', 'Legal', 'Budget.txt'), ('100200300', 'HR', 'Handbook.txt')")
         UI.LoginBehindLicenceCheck()
         SharePointLogin(SiteUrl)
-        EnterProfile("Finance", "Title")
+        SaveFinanceAndHR()
+        EnterProfile("Legal", "Title")
         SaveProfile()
-        EnterProfile("HR", "Title")
-        SaveProfile()
+        Dim kept = Function() XDocument.Load(ProfileFile).Descendants("Profile").Where(Function(p) p.Element("Category").Value <> "Legal").Select(Function(p) String.Join("|", p.Elements().Where(Function(e) Not e.HasAttributes).Select(Function(e) e.Value))).ToArray()
+        Dim before = kept()
 
-        UI.Run(Sub() UI.Main.i_document_category.Text = "Finance")
+        UI.Run(Sub() UI.Main.i_document_category.Text = "Legal")
         Dim r = UI.Start(Sub() UI.Click(UI.Main.b_delete_profile_2))
         Assert.StartsWith("Delete", UI.Answer("Yes"))
         Assert.Equal("Profile Deleted|This profile has been deleted.", UI.Answer())
         UI.Wait(r)
-        Assert.Equal({"HR"}, XDocument.Load(ProfileFile).Descendants("Category").Select(Function(c) c.Value).ToArray())
+        Assert.Equal({"Finance", "HR"}, XDocument.Load(ProfileFile).Descendants("Category").Select(Function(c) c.Value).ToArray())
+        Assert.Equal(before, kept())
+        Assert.Equal({"Y"}, XDocument.Load(ProfileFile).Descendants("Profile").Where(Function(p) p.Element("Category").Value = "HR").Select(Function(p) p.Element("Document_Removal").Value).ToArray())
         Assert.Equal({"Budget.txt"}, Service.Sql("SELECT file_name FROM obreren_document WHERE ready_to_delete = 'Y'"))
         Service.Sql("DELETE FROM obreren_document")
+        AssertRestored("HR")
+        AssertRestored("Finance")
     End Sub
 
     <Fact>
