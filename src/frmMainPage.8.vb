@@ -341,12 +341,15 @@ Partial Public Class frmMainPage
     Private Sub i_site_id_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles i_site_id.LostFocus, i_account_id.LostFocus, i_account_password.LostFocus
         If o_login_credentials_changed.Checked = True Then
             ' The tabs go once the focus has moved: Mono's TabControl can't take their removal
-            ' while the focus moves between two controls of the selected tab.
+            ' while the focus moves between two controls of the selected tab, and takes the focus
+            ' as it removes them, so the control the user moved to gets it back.
             BeginInvoke(New MethodInvoker(Sub()
+                                              Dim focused As Control = ActiveControl
                                               o_tabs.TabPages.Remove(profiles_tab)
                                               o_tabs.TabPages.Remove(delete_tab)
                                               o_tabs.TabPages.Remove(setup_tab)
                                               o_tabs.TabPages.Remove(web_site_tab)
+                                              focused?.Focus()
                                           End Sub))
             l_account_info.Visible = False
             l_name.Visible = False

@@ -105,6 +105,7 @@ Public Class LoginTests
         UI.Run(Sub() UI.Main.i_account_id.Text = "someone@example.com")
         UI.Run(Sub() UI.Main.i_account_password.Focus())
         Assert.Equal({"o_tabs_login"}, UI.TabNames())
+        Assert.True(UI.Run(Function() UI.Main.i_account_password.Focused))
         ' The program goes on answering: the next field takes a change and the focus again.
         UI.Run(Sub()
                    UI.Main.i_account_password.Text = "other1"
