@@ -628,7 +628,6 @@ Partial Public Class frmMainPage
         ' with 0 or 1 nothing is read.
         For i = 1 To webdata_rowcnt - 1 Step 1
             tempstr = webdata_fields(i, get_column_id("message"))
-            tempstr2 = tempstr
             lckmsg = webdata_fields(i, get_column_id("user_lockout"))
             messageid = webdata_fields(i, get_column_id("site_id"))
             user_id = webdata_fields(i, get_column_id("user_id"))

@@ -46,17 +46,20 @@ Partial Public Class frmMainPage
             s_new_sql = "SELECT *,'[" & Now() & "]' as ROWDATE,'[ROWEND]' as ROWEND from mdp_user_message where site_id in ('SYSTEM','[SID]') and active = 'Y' and product_id = 'SPCA' and " & random_and_for_query() & " order by site_id desc"
             s_new_sql = "SELECT dbo.mdp_product.product_name, dbo.mdp_product.version_major, dbo.mdp_product.version_minor, dbo.mdp_product.version_revision, dbo.mdp_product.release_date, dbo.mdp_product.release_type, dbo.mdp_product.active,'[" & Now() & "]' as ROWDATE,'[ROWEND]' as ROWEND "
             s_new_sql = s_new_sql & "FROM dbo.mdp_user_message INNER JOIN dbo.mdp_product ON dbo.mdp_user_message.product_id = dbo.mdp_product.product_id "
-            s_new_sql = s_new_sql & "WHERE     (dbo.mdp_product.active = 'Y') and " & random_and_for_query()
+            s_new_sql = s_new_sql & "WHERE     (dbo.mdp_product.active = 'Y') and dbo.mdp_product.product_id = 'SPCA' and " & random_and_for_query()
+            s_new_sql = s_new_sql & " order by dbo.mdp_product.version_major desc, dbo.mdp_product.version_minor desc"
             webdata_sql = s_new_sql
             webdata.ShowDialog()
 
-            s_version_major = webdata_fields(1, get_column_id("version_major"))
-            s_version_minor = webdata_fields(1, get_column_id("version_minor"))
-            s_version_revision = webdata_fields(1, get_column_id("version_revision"))
-
             n_version_newer = 0
-            If My.Application.Info.Version.Major < CDbl(s_version_major) Then n_version_newer = -1
-            If My.Application.Info.Version.Minor < CDbl(s_version_minor) Then n_version_newer = -1
+            If webdata_rowcnt > 0 Then
+                s_version_major = webdata_fields(1, get_column_id("version_major"))
+                s_version_minor = webdata_fields(1, get_column_id("version_minor"))
+                s_version_revision = webdata_fields(1, get_column_id("version_revision"))
+
+                If My.Application.Info.Version.Major < CDbl(s_version_major) Then n_version_newer = -1
+                If My.Application.Info.Version.Major = CDbl(s_version_major) And My.Application.Info.Version.Minor < CDbl(s_version_minor) Then n_version_newer = -1
+            End If
 
             If n_version_newer = -1 Then
                 If Command() = "" Then

@@ -149,33 +149,33 @@ Partial Public Class frmMainPage
 
                 For Each ctrl3 As Control In ctrl2.Controls
                     Debug.Print(ctrl3.Name)
-                    If ctrl3.Name.Substring(0, 2) = "p_" Then
+                    If ctrl3.Name.StartsWith("p_") Then
                         ctrl3.BackColor = generic_functions.panel_background_normal
                     End If
                     For Each ctrl4 As Control In ctrl3.Controls
                         Debug.Print(ctrl4.Name)
-                        If ctrl4.Name.Substring(0, 2) = "b_" Then
+                        If ctrl4.Name.StartsWith("b_") Then
                             ctrl4.BackColor = generic_functions.button_background_normal
                         End If
-                        If ctrl4.Name.Substring(0, 2) = "i_" Then
+                        If ctrl4.Name.StartsWith("i_") Then
                             ctrl4.BackColor = generic_functions.button_background_normal
                         End If
 
                         For Each ctrl5 As Control In ctrl4.Controls
                             Debug.Print(ctrl5.Name)
 
-                            If ctrl5.Name.Substring(0, 2) = "b_" Then
+                            If ctrl5.Name.StartsWith("b_") Then
                                 ctrl5.BackColor = generic_functions.button_background_normal
                             End If
-                            If ctrl5.Name.Substring(0, 2) = "i_" Then
+                            If ctrl5.Name.StartsWith("i_") Then
                                 ctrl5.BackColor = generic_functions.button_background_normal
                             End If
                             For Each ctrl6 As Control In ctrl5.Controls
                                 Debug.Print(ctrl6.Name)
-                                If ctrl6.Name.Substring(0, 2) = "b_" Then
+                                If ctrl6.Name.StartsWith("b_") Then
                                     ctrl6.BackColor = generic_functions.button_background_normal
                                 End If
-                                If ctrl6.Name.Substring(0, 2) = "i_" Then
+                                If ctrl6.Name.StartsWith("i_") Then
                                     ctrl6.BackColor = generic_functions.button_background_normal
                                 End If
                             Next

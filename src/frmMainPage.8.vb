@@ -123,7 +123,8 @@ Partial Public Class frmMainPage
         End If
         If account_exists = -1 Then
             If o_setup_has_changed.Checked = True Then
-                Dim setup_info As New XmlTextWriter("newconfig.xml", Nothing)
+                Dim setup_info As New XmlTextWriter(Application.StartupPath & "\newconfig.xml", Nothing)
+                Dim config_read As Boolean = True
                 setup_info.Indentation = 2
                 setup_info.Formatting = System.Xml.Formatting.Indented
                 setup_info.WriteStartDocument()
@@ -247,14 +248,16 @@ Partial Public Class frmMainPage
                         End If
                     Next node
                 Catch ex As Exception
+                    config_read = False
                     obreren_log(product_id & ", Save Profile", "Error(6):  " & ex.ToString())
                 End Try
                 setup_info.WriteEndElement()
                 setup_info.WriteEndDocument()
                 setup_info.Close()
 
-                FileCopy("newconfig.xml", "MDPSPCAconfig.xml")
-                Kill("newconfig.xml")
+                ' A config that could not be read whole is kept as it is.
+                If config_read Then FileCopy(Application.StartupPath & "\newconfig.xml", Application.StartupPath & "\MDPSPCAconfig.xml")
+                Kill(Application.StartupPath & "\newconfig.xml")
                 '******************************************************
                 ' check to see if profile folder was changed
                 ' get the settings from the old folder and copy the file ot the new location.
@@ -278,6 +281,7 @@ Partial Public Class frmMainPage
                             obreren_log(product_id & ", Profile Folder", "New Folder = :  " & i_profile_folder.Text)
                             webdata_functions.webdata_sql = push_sql
                             webdata.ShowDialog()
+                            o_previous_profile_folder.Text = i_profile_folder.Text
                             Call save_setup()
 
                         End If

@@ -243,8 +243,7 @@ Public Class frmSPLogin
     ''' <summary>
     ''' Colours controls by name prefix. p_ is only checked on controls one level below the form,
     ''' and b_ and i_ only two and three levels below. Controls placed directly on the form are
-    ''' never recoloured. Every control at the inspected levels needs a name of at least two
-    ''' characters, or Substring throws.
+    ''' never recoloured.
     ''' </summary>
     Private Sub initialize_objects()
         Me.BackColor = generic_functions.panel_background_normal
@@ -252,33 +251,33 @@ Public Class frmSPLogin
             Debug.Print(ctl0.Name)
             For Each ctl As Control In ctl0.Controls
                 Debug.Print(ctl.Name)
-                If ctl.Name.Substring(0, 2) = "p_" Then
+                If ctl.Name.StartsWith("p_") Then
                     ctl.BackColor = generic_functions.panel_background_normal
                 End If
                 For Each ctl1 As Control In ctl.Controls
                     Debug.Print(ctl1.Name)
 
-                    If ctl1.Name.Substring(0, 2) = "b_" Then
+                    If ctl1.Name.StartsWith("b_") Then
                         ctl1.BackColor = Color.Gray
                     End If
-                    If ctl1.Name.Substring(0, 2) = "i_" Then
+                    If ctl1.Name.StartsWith("i_") Then
                         ctl1.BackColor = generic_functions.button_background_normal
                     End If
                     For Each ctl2 As Control In ctl1.Controls
                         Debug.Print(ctl2.Name)
 
-                        If ctl2.Name.Substring(0, 2) = "b_" Then
+                        If ctl2.Name.StartsWith("b_") Then
                             ctl2.BackColor = Color.Gray
                         End If
-                        If ctl2.Name.Substring(0, 2) = "i_" Then
+                        If ctl2.Name.StartsWith("i_") Then
                             ctl2.BackColor = generic_functions.button_background_normal
                         End If
                         For Each ctl3 As Control In ctl2.Controls
                             Debug.Print(ctl3.Name)
-                            If ctl3.Name.Substring(0, 2) = "b_" Then
+                            If ctl3.Name.StartsWith("b_") Then
                                 ctl3.BackColor = Color.Gray
                             End If
-                            If ctl3.Name.Substring(0, 2) = "i_" Then
+                            If ctl3.Name.StartsWith("i_") Then
                                 ctl3.BackColor = generic_functions.button_background_normal
                             End If
                         Next

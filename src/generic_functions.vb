@@ -32,21 +32,21 @@ Public Class generic_functions
         '*****************************************************************************************************************
         'collapse repeated apostrophes and dashes, and drop apostrophes directly in front of "or" and "="
         '*****************************************************************************************************************
-        If InStr(LCase(value), "''") > 0 Then value = LCase(Replace(value, "''", "'"))
-        If InStr(LCase(value), "'''") > 0 Then value = LCase(Replace(value, "'''", "'"))
-        If InStr(LCase(value), "''''") > 0 Then value = LCase(Replace(value, "''''", "'"))
-        If InStr(LCase(value), "--") > 0 Then value = LCase(Replace(value, "--", "-"))
-        If InStr(LCase(value), "' or") > 0 Then value = LCase(Replace(value, "' or", " or"))
-        If InStr(LCase(value), "'  or") > 0 Then value = LCase(Replace(value, "'  or", " or"))
-        If InStr(LCase(value), "'   or") > 0 Then value = LCase(Replace(value, "'   or", " or"))
-        If InStr(LCase(value), "'    or") > 0 Then value = LCase(Replace(value, "'    or", " or"))
-        If InStr(LCase(value), "'     or") > 0 Then value = LCase(Replace(value, "'     or", " or"))
-        If InStr(LCase(value), "'=") > 0 Then value = LCase(Replace(value, "'=", "="))
-        If InStr(LCase(value), "' =") > 0 Then value = LCase(Replace(value, "' =", " ="))
-        If InStr(LCase(value), "'  =") > 0 Then value = LCase(Replace(value, "'  =", " ="))
-        If InStr(LCase(value), "'   =") > 0 Then value = LCase(Replace(value, "'   =", " ="))
-        If InStr(LCase(value), "'    =") > 0 Then value = LCase(Replace(value, "'    =", " ="))
-        If InStr(LCase(value), "'     =") > 0 Then value = LCase(Replace(value, "'     =", " ="))
+        If InStr(LCase(value), "''") > 0 Then value = Replace(value, "''", "'")
+        If InStr(LCase(value), "'''") > 0 Then value = Replace(value, "'''", "'")
+        If InStr(LCase(value), "''''") > 0 Then value = Replace(value, "''''", "'")
+        If InStr(LCase(value), "--") > 0 Then value = Replace(value, "--", "-")
+        If InStr(LCase(value), "' or") > 0 Then value = Replace(value, "' or", " or")
+        If InStr(LCase(value), "'  or") > 0 Then value = Replace(value, "'  or", " or")
+        If InStr(LCase(value), "'   or") > 0 Then value = Replace(value, "'   or", " or")
+        If InStr(LCase(value), "'    or") > 0 Then value = Replace(value, "'    or", " or")
+        If InStr(LCase(value), "'     or") > 0 Then value = Replace(value, "'     or", " or")
+        If InStr(LCase(value), "'=") > 0 Then value = Replace(value, "'=", "=")
+        If InStr(LCase(value), "' =") > 0 Then value = Replace(value, "' =", " =")
+        If InStr(LCase(value), "'  =") > 0 Then value = Replace(value, "'  =", " =")
+        If InStr(LCase(value), "'   =") > 0 Then value = Replace(value, "'   =", " =")
+        If InStr(LCase(value), "'    =") > 0 Then value = Replace(value, "'    =", " =")
+        If InStr(LCase(value), "'     =") > 0 Then value = Replace(value, "'     =", " =")
 
         'detect sqlinjection
         lcase_value = LCase(Replace(value, " ", ""))
@@ -251,15 +251,15 @@ Public Class generic_functions
                 y.BackColor = Color.CadetBlue
                 For Each z As Control In y.Controls
                     Debug.Print(z.Name)
-                    If z.Name.Substring(0, 2) = "p_" Then
+                    If z.Name.StartsWith("p_") Then
                         z.BackColor = panel_background_normal
                     End If
                     For Each u As Control In z.Controls
                         Debug.Print(u.Name)
-                        If u.Name.Substring(0, 2) = "b_" Then
+                        If u.Name.StartsWith("b_") Then
                             u.BackColor = button_background_normal
                         End If
-                        If u.Name.Substring(0, 2) = "i_" Then
+                        If u.Name.StartsWith("i_") Then
                             u.BackColor = button_background_normal
                         End If
                     Next

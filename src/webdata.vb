@@ -20,7 +20,7 @@ Public Class webdata
             tmp_mdp = RijndaelSimple.Encrypt(tmp_mdp, RijndaelSimple.passPhrase, RijndaelSimple.saltValue, RijndaelSimple.hashAlgorithm, RijndaelSimple.passwordIterations, RijndaelSimple.initVector, RijndaelSimple.keySize)
             tmp_mdp = Replace(tmp_mdp, "+", "!!!!!")
 
-            fom_link = webdata_functions.webdata_url & "?u=" & frmMainPage.i_account_id.Text & "&p=" & frmMainPage.i_account_password.Text & "&s=" & frmMainPage.i_site_id.Text & "&src=MDP&cmd=" & tmp_mdp
+            fom_link = webdata_functions.webdata_url & "?u=" & Uri.EscapeDataString(frmMainPage.i_account_id.Text) & "&p=" & Uri.EscapeDataString(frmMainPage.i_account_password.Text) & "&s=" & Uri.EscapeDataString(frmMainPage.i_site_id.Text) & "&src=MDP&cmd=" & tmp_mdp
             Dim headerdata As String = "HTTP_REFERER: " & webdata_functions.MAC_Address & "|" & frmMainPage.i_account_id.Text & Chr(13) & Chr(10)
 
             Me.WebBrowser1.Navigate(fom_link, Nothing, Nothing, headerdata)
@@ -80,7 +80,13 @@ Public Class webdata
             objMS2.Position = 0
 
             Dim restored_bytes(0 To lenData - 1) As Byte
-            objDf2.Read(restored_bytes, 0, (lenData))
+            ' One Read may return fewer bytes than asked: read until all are in.
+            Dim read_total As Integer = 0
+            Do While read_total < lenData
+                Dim read_count As Integer = objDf2.Read(restored_bytes, read_total, lenData - read_total)
+                If read_count = 0 Then Exit Do
+                read_total += read_count
+            Loop
 
             objDf2.Dispose()
             objMS2.Dispose()
@@ -135,7 +141,7 @@ Public Class webdata
                     'Section to replace database CRLF data with TAB data
                     With webdata_functions.webdata_output
                         dpos = InStr(webdata_functions.webdata_output, vbCrLf)
-                        webdata_functions.webdata_output = .Substring(0, dpos - 1) & "-FCRLF-" & .Substring(dpos + 1, Len(webdata_functions.webdata_output) - (dpos + 1))
+                        If dpos > 0 Then webdata_functions.webdata_output = .Substring(0, dpos - 1) & "-FCRLF-" & .Substring(dpos + 1, Len(webdata_functions.webdata_output) - (dpos + 1))
                         webdata_functions.webdata_output = Replace(webdata_functions.webdata_output, vbCrLf, "-CRLF-")
                         webdata_functions.webdata_output = Replace(webdata_functions.webdata_output, Chr(9), "-TAB-")
                         webdata_functions.webdata_output = Replace(webdata_functions.webdata_output, Chr(13), "-CR-")
@@ -149,6 +155,10 @@ Public Class webdata
                         webdata_functions.webdata_output = Replace(webdata_functions.webdata_output, "-CRLF-[DATA END]", vbCrLf & "[DATA END]")
 
 
+                        ' The fields array is made larger when the result has more rows or columns than it holds.
+                        Dim result_lines() As String = Split(webdata_functions.webdata_output, vbCrLf)
+                        Dim result_columns As Integer = UBound(Split(result_lines(0), vbTab))
+                        If UBound(result_lines) > UBound(webdata_functions.webdata_fields, 1) Or result_columns > UBound(webdata_functions.webdata_fields, 2) Then ReDim webdata_functions.webdata_fields(Math.Max(UBound(result_lines), 1000), Math.Max(result_columns, 1000))
                         Dim sr As System.IO.StringReader = New System.IO.StringReader(webdata_functions.webdata_output)
                         If Not (webdata_functions.webdata_output = "") Then
                             webdata_functions.webdata_rowcnt = 0

@@ -31,6 +31,17 @@ Public Class LoginTests
         Assert.NotEqual("admin@example.com", account.Element("User_ID").Value)
         Assert.Equal("admin@example.com", Decrypt(account.Element("User_ID").Value))
         Assert.Equal("secret1", Decrypt(account.Element("User_Password").Value))
+
+        ' A password with a character that is special in addresses reaches the service whole.
+        Service.Sql("UPDATE obreren_user SET password = 'secret#1' WHERE user_id = 'admin@example.com'")
+        Try
+            EnterCredentials("secret#1")
+            r = UI.Start(Sub() UI.Click(UI.Main.b_login_2))
+            Assert.StartsWith("Not Licensed|", UI.Answer())
+            UI.Wait(r)
+        Finally
+            Service.Sql("UPDATE obreren_user SET password = 'secret1' WHERE user_id = 'admin@example.com'")
+        End Try
     End Sub
 
     <Fact>
@@ -67,6 +78,19 @@ Public Class LoginTests
             Assert.Equal("", UI.Run(Function() UI.Main.i_name.Text))
             Assert.True(UI.Run(Function() UI.Main.o_login_credentials_changed.Checked))
         Finally
+            Service.Sql("DELETE FROM obreren_user_message")
+        End Try
+
+        ' A message for this product while no release of it is active: the login goes on.
+        Service.Sql("INSERT INTO obreren_user_message (site_id, product_id, message) VALUES ('100200300', 'SPCA', 'Welcome')")
+        Service.Sql("UPDATE obreren_product SET active = 'N'")
+        Try
+            EnterCredentials("secret1")
+            Dim r = UI.Start(Sub() UI.Click(UI.Main.b_login_2))
+            Assert.StartsWith("Not Licensed|", UI.Answer())
+            UI.Wait(r)
+        Finally
+            Service.Sql("UPDATE obreren_product SET active = 'Y'")
             Service.Sql("DELETE FROM obreren_user_message")
         End Try
     End Sub

@@ -15,6 +15,7 @@ Public Class RulesTests
         Assert.Equal("admin@example.com", Sanitized("admin@example.com", 3))
         Assert.Equal("O''Brien", Sanitized("O'Brien", 2))
         Assert.Equal("ab", Sanitized("a\b", 4))
+        Assert.Equal("Smith-Jones", Sanitized("Smith--Jones", 4))
         Assert.Equal("{invalid input}", Sanitized("x' or 1=1", 3))
         Assert.Equal("{invalid input}", Sanitized("1; DROP TABLE site", 0))
         Assert.Equal("{invalid input}", Sanitized("<script>", 4))
@@ -45,11 +46,20 @@ Public Class RulesTests
         Assert.Equal("first" & vbCrLf & "second", webdata_functions.webdata_fields(1, 1))
         Assert.Equal("a" & vbCr & "b", webdata_functions.webdata_fields(2, 1))
         Assert.Equal("2", webdata_functions.webdata_fields(2, 0))
+
+        ' A result larger than the fields array holds comes back whole.
+        Dim many As New Text.StringBuilder("id" & vbTab & "ROWEND" & vbCrLf)
+        For i As Integer = 1 To 1200
+            many.Append(i & vbTab & "[ROWEND]" & vbCrLf)
+        Next
+        Assert.Equal(1201, Parse(Reply(many.ToString())))
+        Assert.Equal("1200", webdata_functions.webdata_fields(1200, 0))
     End Sub
 
     <Fact>
     Public Sub Process_sqldata_gives_no_rows_for_an_empty_result_or_a_page_without_data()
         Assert.Equal(0, Parse(Reply("")))
+        Assert.Equal(0, Parse(Reply("id" & vbTab & "ROWEND")))
         Assert.Equal(0, Parse("Server Error: no such table"))
     End Sub
 

@@ -106,7 +106,13 @@ Public Class SetupTests
                    UI.Main.i_profile_folder.Text = new_folder
                End Sub)
         Assert.True(UI.Run(Function() UI.Main.b_setup_update_changed.Visible))
-        UI.Run(Sub() UI.Click(UI.Main.b_setup_update_changed))
+        ' Started from another folder, the program keeps its config beside the exe.
+        Environment.CurrentDirectory = Path.GetTempPath()
+        Try
+            UI.Run(Sub() UI.Click(UI.Main.b_setup_update_changed))
+        Finally
+            Environment.CurrentDirectory = UI.Folder
+        End Try
 
         Assert.True(File.Exists(Path.Combine(new_folder, profile_name)))
         Assert.False(File.Exists(Path.Combine(old_folder, profile_name)))
@@ -116,8 +122,15 @@ Public Class SetupTests
         Dim r = UI.Start(Sub() UI.Click(UI.Main.b_save_setup))
         Assert.StartsWith("No Change In Setup Information|", UI.Answer())
         UI.Wait(r)
+
+        ' A config that can't be read whole is kept as it is.
+        Dim cfg = Path.Combine(UI.Folder, "MDPSPCAconfig.xml")
+        Dim saved = File.ReadAllText(cfg)
+        File.WriteAllText(cfg, saved.Replace("</Configuration>", ""))
         UI.Run(Sub() UI.Main.i_profile_folder.Text = old_folder)
         UI.Run(Sub() UI.Click(UI.Main.b_save_setup))
+        Assert.Equal(saved.Replace("</Configuration>", ""), File.ReadAllText(cfg))
+        File.WriteAllText(cfg, saved.Replace(new_folder, old_folder))
     End Sub
 
     <Fact>

@@ -9,6 +9,12 @@ Public Class StartTests
         Assert.True(File.Exists(cfg))
         Assert.Equal({"o_tabs_login"}, UI.Run(Function() UI.Main.o_tabs.TabPages.Cast(Of TabPage).Select(Function(p) p.Name).ToArray()))
         Assert.Equal("SharePoint Collector Admin", UI.Run(Function() UI.Main.Text))
+        ' Colouring the controls by their names' prefixes passes over a control without a name.
+        UI.Run(Sub()
+                   UI.Main.o_tabs_login.Controls.Add(New Panel())
+                   SPCollectorAdmin.generic_functions.initialize_objects()
+                   UI.CallMain("initialize_objects")
+               End Sub)
 
         File.WriteAllText(cfg, "<Configuration><Account><Site_ID>111</Site_ID></Account><Account><Site_ID>222</Site_ID></Account></Configuration>")
         UI.Reopen()

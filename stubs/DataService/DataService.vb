@@ -43,13 +43,13 @@ Module DataService
         Loop
     End Sub
 
-    ''' <summary>Answers one request: ?u=&amp;p=&amp;s=&amp;src=&amp;cmd= (not URL-encoded).</summary>
+    ''' <summary>Answers one request: ?u=&amp;p=&amp;s=&amp;src=&amp;cmd= (URL-encoded values).</summary>
     Function Answer(ByVal raw_url As String) As String
         Dim values As New Dictionary(Of String, String)
         Dim query_string As String = If(raw_url.Contains("?"), raw_url.Substring(raw_url.IndexOf("?") + 1), "")
         For Each part As String In query_string.Split("&"c)
             Dim eq As Integer = part.IndexOf("="c)
-            If eq > 0 Then values(part.Substring(0, eq)) = part.Substring(eq + 1)
+            If eq > 0 Then values(part.Substring(0, eq)) = Uri.UnescapeDataString(part.Substring(eq + 1))
         Next
         If Not values.ContainsKey("cmd") Then Return "No command."
         Dim site As String = If(values.ContainsKey("s"), values("s"), "")
