@@ -4,8 +4,8 @@ Public Class frmBoxBrowser
     Public auto_sw, job_count, email_error As Integer
 
     ''' <summary>
-    ''' Runs for every completed document, including the page that loads after the click, so the
-    ''' fill and click steps repeat on each load. Only the text checks below end the sign-in.
+    ''' Runs for every completed document, including the page that loads after the click. The
+    ''' sign-in is clicked once (auto_sw); the text checks below end the sign-in.
     ''' </summary>
     Private Sub WebBrowser1_DocumentCompleted(sender As System.Object, e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles WebBrowser1.DocumentCompleted
 
@@ -56,7 +56,8 @@ Public Class frmBoxBrowser
         htmlCol = WebBrowser1.Document.GetElementsByTagName("a")
         For Each htmlElem In htmlCol
             ' Just like javascript getElementById()
-            If htmlElem.GetAttribute("id").Equals("login_button_credentials") Then
+            If htmlElem.GetAttribute("id").Equals("login_button_credentials") And auto_sw = 0 Then
+                auto_sw = -1
                 htmlElem.InvokeMember("click")
             End If
         Next

@@ -300,7 +300,7 @@ Public Class frmSPLogin
             frmMainPage.i_sp_login.Text = i_sp_login.Text.Trim
             frmMainPage.i_sp_password.Text = i_sp_password.Text.Trim
         Else
-            frmMainPage.o_custom_credentials.Checked = True
+            frmMainPage.o_current_credentials.Checked = True
         End If
         b_sharepoint_login_2.BackColor = generic_functions.button_background_normal
 

@@ -49,6 +49,17 @@ Public Class BoxTests
         Dim id = CLng(line.Split("|"c)(2).Trim())
         UI.Run(Sub() BoxSync.FileUploaderApp.Program.Main({}, "DELETE", id))
         Assert.False(File.Exists(uploaded))
+
+        ' Three files or more go up together, into the same folder.
+        Dim sources = {"One.txt", "Two.txt", "Three.txt"}.Select(Function(n) Path.Combine(Path.GetTempPath(), n)).ToArray()
+        For Each s In sources
+            File.WriteAllText(s, "part")
+        Next
+        UI.Run(Sub() BoxSync.FileUploaderApp.Program.Main(sources, "UPLOAD", 0))
+        For Each s In sources
+            Assert.True(File.Exists(Path.Combine(Service.BoxFolder, "MyDocPublisher", Path.GetFileName(s))))
+            File.Delete(Path.Combine(Service.BoxFolder, "MyDocPublisher", Path.GetFileName(s)))
+        Next
     End Sub
 
     <Fact>

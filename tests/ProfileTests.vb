@@ -354,5 +354,17 @@ Public Class ProfileTests
         SharePointLogin(SiteUrl)
         Assert.Equal({"Announcements", "Shared Documents", "Staff Survey", "Team Discussion"}, ListTitles())
         Assert.Equal({"o_tabs_profiles", "o_tabs_delete", "o_tabs_setup", "o_tabs_web_site", "o_tabs_login"}, UI.TabNames())
+
+        ' With the current account chosen in the dialog, the main page uses it too.
+        Dim r = UI.Start(Sub() UI.Click(UI.Main.b_sharepoint_login_2))
+        Dim dialog = UI.Dialog(Of frmSPLogin)()
+        UI.Run(Sub()
+                   dialog.i_sp_site_url.Text = SiteUrl
+                   CType(GetType(frmSPLogin).GetProperty("o_current_credentials", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog), RadioButton).Checked = True
+                   UI.Click(dialog.b_sharepoint_login_2)
+               End Sub)
+        UI.Wait(r)
+        Assert.True(UI.Run(Function() UI.Main.o_current_credentials.Checked))
+        Assert.Equal({"Announcements", "Shared Documents", "Staff Survey", "Team Discussion"}, ListTitles())
     End Sub
 End Class

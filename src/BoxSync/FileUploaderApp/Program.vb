@@ -16,6 +16,7 @@ Namespace BoxSync.FileUploaderApp
             _fileNames = args
             Dim provider = New BoxProvider(frmMainPage.box_api_key)
             frmMainPage.box_authorization_in_progress = -1
+            frmMainPage.box_error_sw = 0
             Application.DoEvents()
             provider.StartAuthentication()
             Try
@@ -33,6 +34,7 @@ Namespace BoxSync.FileUploaderApp
                     Thread.Sleep(1000)
                     Application.DoEvents()
                 End While
+                If frmMainPage.box_error_sw = -1 Then Exit Sub
                 frmMainPage.box_finished_authentication_in_progress = -1
                 Application.DoEvents()
 
@@ -51,6 +53,7 @@ Namespace BoxSync.FileUploaderApp
                         If args.Length < 3 Then
                             response = provider.UploadFiles(args)
                         Else
+                            frmMainPage.box_delete_in_progress = -1
                             provider.AsyncUploadFiles(args, AddressOf AsyncUploadCompleted)
                             While (frmMainPage.box_delete_in_progress = -1)
                                 Thread.Sleep(1000)
@@ -79,7 +82,7 @@ Namespace BoxSync.FileUploaderApp
         End Sub
 
         Private Shared Sub AsyncUploadCompleted(ByVal uploadFileStatuses As Dictionary(Of File, UploadFileError))
-
+            frmMainPage.box_delete_in_progress = 0
         End Sub
     End Class
 
@@ -120,7 +123,7 @@ Namespace BoxSync.FileUploaderApp
 
 
         Public Sub AsyncUploadFiles(ByVal files() As String, ByVal asyncUploadCompleted As Action(Of Dictionary(Of File, UploadFileError)))
-            _manager.AddFiles(files, 0, False, String.Empty, Nothing, AddressOf AsyncUploadFinished, asyncUploadCompleted)
+            _manager.AddFiles(files, frmMainPage.box_mydocpublisher_folder_id, False, String.Empty, Nothing, AddressOf AsyncUploadFinished, asyncUploadCompleted)
         End Sub
 
         Private Sub AsyncUploadFinished(ByVal response As UploadFileResponse)
@@ -134,16 +137,21 @@ Namespace BoxSync.FileUploaderApp
         End Sub
 
         Private Sub GetTicketCompleted(ByVal response As GetTicketResponse)
-            If response.Status = GetTicketStatus.AllOk Then
+            Try
+                If response.Status = GetTicketStatus.AllOk Then
 
-                _ticket = response.Ticket
-                frmMainPage.box_authorization_ticket = response.Ticket
-                frmMainPage.box_authentication_url = "https://" & String.Format("www.box.net/api/1.0/auth/{0}", response.Ticket)
-                frmBoxBrowser.ShowDialog()
-                frmBoxBrowser.Dispose()
-            Else
-                Throw If(response.Error, New ApplicationException(String.Format("Can't get an authorization ticket. Operation status is {0}", response.Status)))
-            End If
+                    _ticket = response.Ticket
+                    frmMainPage.box_authorization_ticket = response.Ticket
+                    frmMainPage.box_authentication_url = "https://" & String.Format("www.box.net/api/1.0/auth/{0}", response.Ticket)
+                    frmBoxBrowser.ShowDialog()
+                    frmBoxBrowser.Dispose()
+                Else
+                    Throw If(response.Error, New ApplicationException(String.Format("Can't get an authorization ticket. Operation status is {0}", response.Status)))
+                End If
+            Catch ex As Exception
+                frmMainPage.box_authorization_in_progress = 0
+                frmMainPage.box_error_sw = -1
+            End Try
         End Sub
     End Class
 

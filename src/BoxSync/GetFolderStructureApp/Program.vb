@@ -9,7 +9,7 @@ Namespace BoxSync.GetFolderStructureApp
         Private _ticket As String
 
         Public Sub New(ByVal applicationApiKey As String)
-            _manager = New Global.BoxSync.Core.BoxManager(frmMainPage.o_box_api_key.Text, "http://box.net/api/soap", Nothing)
+            _manager = New Global.BoxSync.Core.BoxManager(applicationApiKey, "http://box.net/api/soap", Nothing)
             Debug.Print(SPCollectorAdmin.frmMainPage.o_box_api_key.Text)
         End Sub
 
@@ -148,7 +148,8 @@ Namespace BoxSync.GetFolderStructureApp
                 frmMainPage.box_finished_authentication_in_progress = 0
 
             Catch
-
+                frmMainPage.box_error_sw = -1
+                frmMainPage.box_finished_authentication_in_progress = 0
             End Try
 
 
