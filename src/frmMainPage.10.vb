@@ -193,13 +193,17 @@ Partial Public Class frmMainPage
                         docuemnt_is_removed = 0
                     Else
                         docuemnt_is_removed = -1
-                        MsgBox("This profile cannot be deleted at the current time.  There are pending transactions that have to be processed first.", MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.SystemModal, "Pending File Transaction")
+                        MsgBox("This profile cannot be deleted at the current time.  There are pending transactions that have to be processed first.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Pending File Transaction")
                     End If
+                Else
+                    ' No uploads folder on this computer, so nothing is pending here: the
+                    ' category's documents are marked for removal all the same.
+                    webdata_sql = "update obreren_document set display='N', active='N', ready_to_delete = 'Y' where site_id='[SID]' and category_name = '" & Replace(i_document_category.Text, "'", "''") & "'"
+                    My.Forms.webdata.ShowDialog()
                 End If
 
                 ' docuemnt_is_removed starts at 0, so when the folder query returns no rows the
-                ' profile file is still rewritten and the form reset here, while the document
-                ' update and the history file deletion above are skipped. Only the pending-upload
+                ' profile file is still rewritten and the form reset here. Only the pending-upload
                 ' case (-1) stops this block.
                 If docuemnt_is_removed = 0 Then
 
@@ -208,6 +212,7 @@ Partial Public Class frmMainPage
                     ' user u1.
                     t = i_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString & ".xml"
                     ar = i_profile_folder.Text & "\new_MDPSPCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString & ".xml"
+                    Dim profile_rewritten As Boolean = True
 
                     Try
                         ' With no profile file nothing is rewritten, yet the form reset and the
@@ -511,6 +516,7 @@ Partial Public Class frmMainPage
                                     Next node
                                 Catch ex As Exception
                                     obreren_log(product_id & ", Delete Profile", "Error(9):  " & ex.ToString)
+                                    profile_rewritten = False
                                 End Try
 
                                 'Close the parent node only because it is "Library".
@@ -530,17 +536,19 @@ Partial Public Class frmMainPage
                                     End If
                                 Next
 
-                                ' The profile file is replaced only after the new file is
-                                ' complete; if the copy fails, the catch below logs it and the
+                                ' The profile file is replaced only when every stored profile was
+                                ' read; if the copy fails, the catch below logs it and the
                                 ' temporary file is left in place because Kill is not reached.
-                                FileCopy(ar, t)
+                                If profile_rewritten Then FileCopy(ar, t)
                                 Kill(ar)
                             Catch ex As Exception
+                                profile_rewritten = False
                                 obreren_log(product_id & ", Delete Profile", "Error(10):  " & ex.ToString)
                                 Debug.Print(ex.ToString)
                             End Try
                         End If
                     Catch ex As Exception
+                        profile_rewritten = False
                         obreren_log(product_id & ", Delete Profile", "Error(11):  " & ex.ToString)
                     End Try
 
@@ -556,14 +564,18 @@ Partial Public Class frmMainPage
                     i_column_filter_reset_2_select.Text = ""
                     i_delete_on_removal.Checked = False
                     load_category_list()
-                    ' Shown whenever this block is reached, whether or not a profile file existed
-                    ' to rewrite.
-                    MsgBox("This profile has been deleted.", MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.SystemModal, "Profile Deleted")
+                    ' Shown whether or not a profile file existed to rewrite; a rewrite that failed
+                    ' is reported instead.
+                    If profile_rewritten Then
+                        MsgBox("This profile has been deleted.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Profile Deleted")
+                    Else
+                        MsgBox("Delete Profile Error", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "ERROR")
+                    End If
 
                 End If
             End If
         Else
-            MsgBox("The profile is blank.  Please select a profile to delete.", MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.SystemModal, "No Profile Selected")
+            MsgBox("The profile is blank.  Please select a profile to delete.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "No Profile Selected")
         End If
 
         b_delete_profile.BackColor = button_background_normal

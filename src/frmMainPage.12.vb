@@ -106,7 +106,8 @@ Partial Public Class frmMainPage
         Dim owner_xml As String
         Dim source_xml As String
 
-        Dim writer As XmlTextWriter = New XmlTextWriter("newhistory.xml", Nothing)
+        Dim new_history_xml As String = Path.Combine(Path.GetTempPath(), "newhistory.xml")
+        Dim writer As XmlTextWriter = New XmlTextWriter(new_history_xml, Nothing)
         'Set the Indentation, The Formatting property specifies to indent the nodes based on the indentation property.
         writer.Indentation = 2
         writer.Formatting = Formatting.Indented
@@ -128,6 +129,7 @@ Partial Public Class frmMainPage
                         'Reset the variables as they will be populated in the loop (if they still exist on the XML)
                         original_xml_name = ""
                         mdp_xml_name = ""
+                        category_xml = ""
                         size_xml = ""
                         date_xml = ""
                         owner_xml = ""
@@ -172,9 +174,9 @@ Partial Public Class frmMainPage
         writer.WriteEndDocument()
         writer.Close()
         If doWrite = -1 Then
-            FileCopy("newhistory.xml", FSA_history_xml)
+            FileCopy(new_history_xml, FSA_history_xml)
         End If
-        Kill("newhistory.xml")
+        Kill(new_history_xml)
     End Sub
 
     Private Function get_document_status(ByVal category)
@@ -256,7 +258,7 @@ Partial Public Class frmMainPage
                 End If
             End If
         Else
-            MsgBox("No file has been selected.", vbCritical + vbSystemModal + vbQuestion, "No File Selected")
+            MsgBox("No file has been selected.", vbCritical + vbSystemModal, "No File Selected")
         End If
     End Sub
 
@@ -359,7 +361,7 @@ Partial Public Class frmMainPage
                     open_in_default_program("http://www.app-portal.example/sendpw.aspx?b_submit=Y&email_address=" & Uri.EscapeDataString(Me.i_account_id.Text))
                 End If
             Else
-                MsgBox("To request your password, you must enter a valid PriveLio email Address.", vbCritical + vbSystemModal + vbQuestion, "Email Address Required")
+                MsgBox("To request your password, you must enter a valid PriveLio email Address.", vbCritical + vbSystemModal, "Email Address Required")
             End If
         Else
             MsgBox("In development mode.")

@@ -424,7 +424,7 @@ Partial Public Class frmMainPage
             Dim this_xml As String
 
             this_xml = "<?xml version='1.0'?>" & RunXPathQuery(listAndView, "/sp:ListAndView/sp:View/sp:ViewFields")(0).OuterXml
-            this_xml.Replace("<ViewFields xmlns=""http://schemas.microsoft.com/sharepoint/soap/"">", "<ViewFields>")
+            this_xml = this_xml.Replace("<ViewFields xmlns=""http://schemas.microsoft.com/sharepoint/soap/"">", "<ViewFields>")
             o_view_column_names.Items.Clear()
 
             Using reader As XmlReader = XmlReader.Create(New StringReader(this_xml))

@@ -82,10 +82,10 @@ Partial Public Class frmMainPage
             ' ViewFields element.
             If tmp = -1 Then
                 sb.AppendFormat("<FieldRef Name=""{0}"" StaticName=""{1}"" DisplayName=""{2}"" Type=""{3}""/>", _
-                                xnode.Attributes("Name").Value, _
-                                xnode.Attributes("StaticName").Value, _
-                                xnode.Attributes("DisplayName").Value, _
-                                xnode.Attributes("Type").Value)
+                                System.Security.SecurityElement.Escape(xnode.Attributes("Name").Value), _
+                                System.Security.SecurityElement.Escape(xnode.Attributes("StaticName").Value), _
+                                System.Security.SecurityElement.Escape(xnode.Attributes("DisplayName").Value), _
+                                System.Security.SecurityElement.Escape(xnode.Attributes("Type").Value))
             End If
         Next
         sb.Append("</ViewFields>")
@@ -135,14 +135,16 @@ Partial Public Class frmMainPage
         Dim root As XmlElement = doc.DocumentElement
 
         ' Only top-level nodes that have children are handled, so an XML declaration or comment
-        ' before the root is skipped. The counters are reset once per such node, not once per
-        ' column.
+        ' before the root is skipped. The list type counters are reset once per such node; tmp
+        ' marks each column and is -1 again after the loop only if no column was a marker.
         For Each xnode As XmlNode In doc
             If xnode.HasChildNodes Then
                 Issues = 0
                 Survey = 0
                 tmp = -1
                 For Each xnode1 As XmlNode In xnode.ChildNodes
+                    Dim marker_seen As Integer = tmp
+                    tmp = -1
                     ' Every field must carry DisplayName, StaticName and Type attributes, or
                     ' reading Value throws NullReferenceException.
                     Dim strArr() As String = {xnode1.Attributes("DisplayName").Value, xnode1.Attributes("StaticName").Value, xnode1.Attributes("Type").Value, Nothing}
@@ -186,13 +188,12 @@ Partial Public Class frmMainPage
                         tmp = 0 : DocumentLibrary = -1
                     End If
 
-                    ' Once any marker field has set tmp to 0, it stays 0 for the rest of this
-                    ' node's columns. From then on every later column is also kept out of both
-                    ' filter boxes.
+                    ' A marker field is kept out of both filter boxes.
                     If tmp = -1 Then
                         i_column_filter_name_1_select.Items.Add(xnode1.Attributes("StaticName").Value)
                         i_column_filter_name_2_select.Items.Add(xnode1.Attributes("StaticName").Value)
                     End If
+                    If marker_seen = 0 Then tmp = 0
 
                 Next
 
@@ -235,8 +236,9 @@ Partial Public Class frmMainPage
             End If
 
         Catch ex As Exception
-            ' On any failure the error is logged and the grid keeps whatever it showed before.
+            ' On any failure the error is logged and the grid is cleared.
             obreren_log(product_id & ", Populate Column List", "Error(20):  " & ex.ToString)
+            o_list_content.DataSource = Nothing
         End Try
     End Sub
 #End Region

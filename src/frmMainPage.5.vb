@@ -291,6 +291,7 @@ Partial Public Class frmMainPage
             sp_xml_profile.Load(i_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString() & ".xml")  'Get content
             Dim xmlLevel1 As XmlNodeList = sp_xml_profile.GetElementsByTagName("Profile")
             For Each xmlLevel2 As XmlNode In xmlLevel1
+                l_site = "" : u_list_name = "" : l_actual_name = "" : l_cat_name = ""
                 For i = 0 To xmlLevel2.ChildNodes.Count - 1
                     If xmlLevel2.ChildNodes.Item(i).Name.ToString = "Site" Then
                         l_site = xmlLevel2.ChildNodes.Item(i).InnerText

@@ -162,7 +162,7 @@ Partial Public Class frmMainPage
                     ' get the url of the file
                     Dim one_sp_site As SPWSLists.Lists = New SPWSLists.Lists
                     one_sp_site.PreAuthenticate = True
-                    one_sp_site.Credentials = System.Net.CredentialCache.DefaultCredentials
+                    one_sp_site.Credentials = WSlists.Credentials
                     one_sp_site.Url = site_url + "/_vti_bin/lists.asmx"
 
                     Dim one_list_xml As System.Xml.XmlTextReader = Nothing
@@ -232,63 +232,78 @@ Partial Public Class frmMainPage
                                 item_id = one_sp_listitem_dr("ows_ID").ToString()
                                 Dim obj_id As String = one_sp_listitem_dr("ows_ID").ToString()
 
-                                Dim myrequest As HttpWebRequest
-                                myrequest = HttpWebRequest.Create(sp_file_url)
-                                myrequest.Credentials = System.Net.CredentialCache.DefaultCredentials
+                                ' A file that can't be fetched or written is logged and left out;
+                                ' the response and the files are closed either way.
+                                Dim myresponse As HttpWebResponse = Nothing
+                                Dim mystream As Stream = Nothing
+                                Dim myfile As FileStream = Nothing
+                                Try
+                                    Dim myrequest As HttpWebRequest
+                                    myrequest = HttpWebRequest.Create(sp_file_url)
+                                    myrequest.Credentials = WSlists.Credentials
 
-                                Dim myresponse As HttpWebResponse
-                                myresponse = myrequest.GetResponse()
-                                Dim mystream As Stream
-                                mystream = myresponse.GetResponseStream()
-                                ' VB array bounds are inclusive, so this buffer holds 100001
-                                ' bytes. At most that many bytes of a file are read and written.
-                                Dim bytebuffer(100000) As Byte
-                                Dim maxbuffer As Integer = Convert.ToInt32(bytebuffer.Length)
-                                Dim currentpos As Integer = 0
-                                Dim readblocks As Integer
+                                    myresponse = myrequest.GetResponse()
+                                    mystream = myresponse.GetResponseStream()
+                                    ' VB array bounds are inclusive, so this buffer starts at 100001
+                                    ' bytes; it doubles whenever it is full, so the whole file is read.
+                                    Dim bytebuffer(100000) As Byte
+                                    Dim maxbuffer As Integer = Convert.ToInt32(bytebuffer.Length)
+                                    Dim currentpos As Integer = 0
+                                    Dim readblocks As Integer
 
-                                ' Read may return fewer bytes than asked for, so the position
-                                ' advances and the remaining room shrinks by what arrived. A
-                                ' return of 0 means the stream has ended.
-                                Do While maxbuffer > 0
-                                    readblocks = mystream.Read(bytebuffer, currentpos, maxbuffer)
-                                    If readblocks = 0 Then
-                                        Exit Do
+                                    ' Read may return fewer bytes than asked for, so the position
+                                    ' advances and the remaining room shrinks by what arrived. A
+                                    ' return of 0 means the stream has ended.
+                                    Do While maxbuffer > 0
+                                        readblocks = mystream.Read(bytebuffer, currentpos, maxbuffer)
+                                        If readblocks = 0 Then
+                                            Exit Do
+                                        End If
+                                        currentpos = CInt((currentpos + readblocks))
+                                        maxbuffer = CInt((maxbuffer - readblocks))
+                                        If maxbuffer = 0 Then
+                                            ReDim Preserve bytebuffer(bytebuffer.Length * 2 - 1)
+                                            maxbuffer = bytebuffer.Length - currentpos
+                                        End If
+                                    Loop
+
+                                    ' The base is normalised and given a trailing separator so the
+                                    ' StartsWith test below matches only on a folder boundary. For
+                                    ' example, "c:\docs\" does not prefix "c:\docs2\a.txt".
+                                    Dim base_full_path As String = Path.GetFullPath(Path.Combine(sp_file_path, "."))
+                                    If Not base_full_path.EndsWith(Path.DirectorySeparatorChar.ToString()) Then
+                                        base_full_path = base_full_path & Path.DirectorySeparatorChar
                                     End If
-                                    currentpos = CInt((currentpos + readblocks))
-                                    maxbuffer = CInt((maxbuffer - readblocks))
-                                Loop
+                                    ' Path.GetFileName drops any folder part of the list item's name,
+                                    ' so only the last segment is joined to the base. GetFullPath then
+                                    ' resolves the result before the check below.
+                                    Dim local_file_path As String = Path.GetFullPath(Path.Combine(base_full_path, Path.GetFileName(sp_file_name)))
 
-                                ' The base is normalised and given a trailing separator so the
-                                ' StartsWith test below matches only on a folder boundary. For
-                                ' example, "c:\docs\" does not prefix "c:\docs2\a.txt".
-                                Dim base_full_path As String = Path.GetFullPath(Path.Combine(sp_file_path, "."))
-                                If Not base_full_path.EndsWith(Path.DirectorySeparatorChar.ToString()) Then
-                                    base_full_path = base_full_path & Path.DirectorySeparatorChar
-                                End If
-                                ' Path.GetFileName drops any folder part of the list item's name,
-                                ' so only the last segment is joined to the base. GetFullPath then
-                                ' resolves the result before the check below.
-                                Dim local_file_path As String = Path.GetFullPath(Path.Combine(base_full_path, Path.GetFileName(sp_file_name)))
+                                    ' The saved file must land directly in the base folder: the full
+                                    ' path has to be longer than the base, start with it
+                                    ' (case-insensitive, as Windows paths are), and hold no further
+                                    ' separator after it. Example: base "c:\" and name "report.docx"
+                                    ' give "c:\report.docx" and pass. A name that reduces to an empty
+                                    ' file name gives just "c:\" and is rejected.
+                                    If local_file_path.Length > base_full_path.Length AndAlso _
+                                       local_file_path.StartsWith(base_full_path, StringComparison.OrdinalIgnoreCase) AndAlso _
+                                       local_file_path.IndexOf(Path.DirectorySeparatorChar, base_full_path.Length) < 0 Then
+                                        myfile = New FileStream(local_file_path, FileMode.Create, FileAccess.Write)
 
-                                ' The saved file must land directly in the base folder: the full
-                                ' path has to be longer than the base, start with it
-                                ' (case-insensitive, as Windows paths are), and hold no further
-                                ' separator after it. Example: base "c:\" and name "report.docx"
-                                ' give "c:\report.docx" and pass. A name that reduces to an empty
-                                ' file name gives just "c:\" and is rejected.
-                                If local_file_path.Length > base_full_path.Length AndAlso _
-                                   local_file_path.StartsWith(base_full_path, StringComparison.OrdinalIgnoreCase) AndAlso _
-                                   local_file_path.IndexOf(Path.DirectorySeparatorChar, base_full_path.Length) < 0 Then
-                                    Dim myfile As New FileStream(local_file_path, FileMode.Create, FileAccess.Write)
-
-                                    myfile.Write(bytebuffer, 0, currentpos)
-                                    mystream.Close()
-                                    myfile.Close()
-                                Else
-                                    mystream.Close()
-                                    obreren_log(product_id + ", Download File", "Error(26):  Invalid file name " + sp_file_name)
-                                End If
+                                        myfile.Write(bytebuffer, 0, currentpos)
+                                        mystream.Close()
+                                        myfile.Close()
+                                    Else
+                                        mystream.Close()
+                                        obreren_log(product_id + ", Download File", "Error(26):  Invalid file name " + sp_file_name)
+                                    End If
+                                Catch ex As Exception
+                                    obreren_log(product_id + ", Download File", "Error(26):  " + ex.ToString)
+                                Finally
+                                    If myfile IsNot Nothing Then myfile.Close()
+                                    If mystream IsNot Nothing Then mystream.Close()
+                                    If myresponse IsNot Nothing Then myresponse.Close()
+                                End Try
 
                             End If
 

@@ -120,9 +120,11 @@ Partial Public Class frmMainPage
             generic_functions.obreren_log(generic_functions.product_id + ", Save Profile", "Error(1):  " + ex.ToString)
         End Try
 
+        Dim update_writer As XmlTextWriter = Nothing
         Try
 
             Dim writer As New XmlTextWriter(i_fso_file_update, Nothing)
+            update_writer = writer
             writer.Indentation = 2
             writer.Formatting = Xml.Formatting.Indented
 
@@ -321,9 +323,10 @@ Partial Public Class frmMainPage
                 Next parent_node
 
             Catch ex As Exception
-                ' An exception stops copying the remaining stored profiles. The current profile is
-                ' still written, and the temporary file still replaces the original.
+                ' Stored profiles that can't be read whole stop the save: the original file is kept
+                ' and the outer handler reports the error.
                 generic_functions.obreren_log(generic_functions.product_id + ", Save Profile", "Error(2):  " + ex.ToString)
+                Throw
             End Try
 
             ' The site URL is not part of the earlier validation. The current Profile element is
@@ -480,13 +483,15 @@ Partial Public Class frmMainPage
             MsgBox("This profile update is complete.", MsgBoxStyle.OkOnly, "Profile Update")
 
         Catch ex As Exception
+            ' The temporary file is released, so the next save can write it again.
+            If update_writer IsNot Nothing Then update_writer.BaseStream?.Close()
             generic_functions.obreren_log(generic_functions.product_id + ", Save Profile", "Error(3):  " + ex.ToString)
             ' The folder error is recognised by the English text of the exception message. Any
             ' other text falls through to the generic message.
             If InStr(ex.ToString, "Could not find a part of the path") > 0 Then
-                MsgBox("The folder for saving the profile is invalid.  Please verify the location in the 'Setup' tab.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal Or MsgBoxStyle.Question, "ERROR")
+                MsgBox("The folder for saving the profile is invalid.  Please verify the location in the 'Setup' tab.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "ERROR")
             Else
-                MsgBox("Save Profile Error", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal Or MsgBoxStyle.Question, "ERROR")
+                MsgBox("Save Profile Error", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "ERROR")
             End If
         End Try
 

@@ -12,7 +12,7 @@ Partial Public Class frmMainPage
             Dim result As String = ""
             Dim sharepointService = New SPWSLists.Lists()
             sharepointService.PreAuthenticate = True
-            sharepointService.Credentials = CredentialCache.DefaultCredentials
+            sharepointService.Credentials = WSlists.Credentials
             sharepointService.Url = url & "/_vti_bin/lists.asmx"
 
             Dim xmlReader As XmlTextReader = Nothing

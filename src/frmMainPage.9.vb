@@ -294,10 +294,10 @@ Partial Public Class frmMainPage
                 ' The button colour is reset whether or not the profile was saved.
                 b_save_profile.BackColor = generic_functions.button_background_normal
             Else
-                MsgBox("The profile name can only contain numbers and letters.  Special characters are invalid.", MsgBoxStyle.Critical + MsgBoxStyle.Question + MsgBoxStyle.SystemModal, "Invalid Profile Name")
+                MsgBox("The profile name can only contain numbers and letters.  Special characters are invalid.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Invalid Profile Name")
             End If
         Else
-            MsgBox("Profiles can only be saved using a 'Document Library'.  Please select a library for this profile.", MsgBoxStyle.Critical + MsgBoxStyle.Question + MsgBoxStyle.SystemModal, "Invalid List Type")
+            MsgBox("Profiles can only be saved using a 'Document Library'.  Please select a library for this profile.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Invalid List Type")
         End If
 
     End Sub

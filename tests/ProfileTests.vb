@@ -1,3 +1,4 @@
+Imports System.Net
 Imports SPCollectorAdmin
 
 ''' <summary>The SharePoint jobs; they begin behind the licence check.</summary>
@@ -9,16 +10,24 @@ Public Class ProfileTests
         End Get
     End Property
 
-    ''' <summary>SharePoint login through frmSPLogin with the given site address.</summary>
-    Public Shared Sub SharePointLogin(ByVal address As String)
+    ''' <summary>SharePoint login through frmSPLogin with the given site address and custom login.</summary>
+    Public Shared Sub SharePointLogin(ByVal address As String, Optional ByVal login As String = "", Optional ByVal password As String = "")
         Dim r = UI.Start(Sub() UI.Click(UI.Main.b_sharepoint_login_2))
         Dim dialog = UI.Dialog(Of frmSPLogin)()
         UI.Run(Sub()
                    dialog.i_sp_site_url.Text = address
+                   DialogControl(Of RadioButton)(dialog, "o_custom_credentials").Checked = True
+                   DialogControl(Of TextBox)(dialog, "i_sp_login").Text = login
+                   DialogControl(Of TextBox)(dialog, "i_sp_password").Text = password
                    UI.Click(dialog.b_sharepoint_login_2)
                End Sub)
         UI.Wait(r)
     End Sub
+
+    ''' <summary>One of the login dialog's private controls, by name (on the UI thread).</summary>
+    Private Shared Function DialogControl(Of T)(ByVal dialog As frmSPLogin, ByVal name As String) As T
+        Return CType(GetType(frmSPLogin).GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog), T)
+    End Function
 
     Private Shared Function ListTitles() As String()
         Return UI.Run(Function() UI.Control(Of ListBox)("i_sp_list").Items.Cast(Of DataRowView).Select(Function(v) CStr(v("TitleRender"))).ToArray())
@@ -154,6 +163,27 @@ Public Class ProfileTests
         Service.Sql("DELETE FROM obreren_document")
         AssertRestored("HR")
         AssertRestored("Finance")
+
+        ' Without an uploads folder on this computer the documents are marked all the same.
+        Service.Sql("DELETE FROM obreren_client_folder WHERE folder_type = 'DOCUMENT'")
+        Service.Sql("INSERT INTO obreren_document (site_id, category_name, file_name) VALUES ('100200300', 'HR', 'Handbook.txt')")
+        UI.Run(Sub() UI.Main.i_document_category.Text = "HR")
+        r = UI.Start(Sub() UI.Click(UI.Main.b_delete_profile_2))
+        Assert.StartsWith("Delete", UI.Answer("Yes"))
+        Assert.Equal("Profile Deleted|This profile has been deleted.", UI.Answer())
+        UI.Wait(r)
+        Assert.Equal({"Handbook.txt"}, Service.Sql("SELECT file_name FROM obreren_document WHERE ready_to_delete = 'Y'"))
+        Service.Sql("DELETE FROM obreren_document")
+
+        ' A profile file that can't be read whole is kept, and the delete is reported as failed.
+        Dim broken = File.ReadAllText(ProfileFile).Replace("</Library>", "")
+        File.WriteAllText(ProfileFile, broken)
+        UI.Run(Sub() UI.Main.i_document_category.Text = "Finance")
+        r = UI.Start(Sub() UI.Click(UI.Main.b_delete_profile_2))
+        Assert.StartsWith("Delete", UI.Answer("Yes"))
+        Assert.Equal("ERROR|Delete Profile Error", UI.Answer())
+        UI.Wait(r)
+        Assert.Equal(broken, File.ReadAllText(ProfileFile))
     End Sub
 
     <Fact>
@@ -169,6 +199,9 @@ Public Class ProfileTests
                              End Function))
         Next
         Assert.Equal({"List", "Document Library", "Survey", "Discussion Board"}, types)
+        ' The list's columns after its Attachments marker are offered as filters too.
+        UI.Run(Sub() UI.Control(Of ListBox)("i_sp_list").SelectedIndex = 0)
+        Assert.Equal({"Body", "Expires", "ID", "Title"}, UI.Run(Function() UI.Main.i_column_filter_name_1_select.Items.Cast(Of String).OrderBy(Function(n) n).ToArray()))
         UI.Run(Sub() UI.Control(Of ListBox)("i_sp_list").SelectedIndex = 1)
         Assert.Equal({"All Documents", "By Department"}, UI.Run(Function() UI.Main.i_view_name.Items.Cast(Of DataRowView).Select(Function(v) CStr(v("DisplayName"))).ToArray()))
         Assert.Equal({"Budget.txt", "Handbook.txt"}, UI.Run(Function() UI.Control(Of DataGridView)("o_list_content").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("ows_LinkFilename").Value)).ToArray()))
@@ -215,6 +248,15 @@ Public Class ProfileTests
             Service.Sql("UPDATE mdp_account SET max_view_count = 10")
         End Try
         Assert.False(File.Exists(ProfileFile))
+
+        ' Stored profiles that can't be read whole are kept and the save is reported as failed.
+        File.WriteAllText(ProfileFile, "<Library><Profile><Site>x</Site>")
+        EnterProfile("Finance", "Title")
+        Dim r = UI.Start(Sub() UI.Click(UI.Main.b_save_profile_2))
+        Assert.Equal("ERROR|Save Profile Error", UI.Answer())
+        UI.Wait(r)
+        Assert.Equal("<Library><Profile><Site>x</Site>", File.ReadAllText(ProfileFile))
+        File.Delete(ProfileFile)
     End Sub
 
     <Fact>
@@ -289,9 +331,15 @@ Public Class ProfileTests
         UI.Run(Sub() UI.Main.i_uploaded_file_list.SelectedItem = "Budget_1.txt")
         Assert.Equal({"Budget.txt", "1,234 Bytes", "Ada"}, UI.Run(Function() {UI.Main.l_original_file_name.Text, UI.Main.l_file_size.Text, UI.Main.l_owner.Text}))
 
-        Dim r = UI.Start(Sub() UI.Click(UI.Main.b_delete_document_2))
-        Assert.StartsWith("Delete File From Web Site|Selected Document:  Budget_1.txt", UI.Answer("Yes"))
-        UI.Wait(r)
+        ' Started from a folder it can't write in, the program still rewrites the history.
+        Environment.CurrentDirectory = "/proc"
+        Try
+            Dim r = UI.Start(Sub() UI.Click(UI.Main.b_delete_document_2))
+            Assert.StartsWith("Delete File From Web Site|Selected Document:  Budget_1.txt", UI.Answer("Yes"))
+            UI.Wait(r)
+        Finally
+            Environment.CurrentDirectory = UI.Folder
+        End Try
         Assert.Equal({"Handbook_2.txt"}, UI.Run(Function() UI.Main.i_uploaded_file_list.Items.Cast(Of String).ToArray()))
         Assert.Equal({"Handbook_2.txt"}, XDocument.Load(history).Descendants("File").Select(Function(f) f.Attribute("MDP_Name").Value).ToArray())
         Assert.Equal({"Budget_1.txt"}, Service.Sql("SELECT file_name FROM obreren_document WHERE ready_to_delete = 'Y'"))
@@ -318,13 +366,69 @@ Public Class ProfileTests
         ' The program saves under c:\, a folder the run makes beside the program here.
         Directory.CreateDirectory(Path.Combine(UI.Folder, "c:"))
         File.Delete(Path.Combine(UI.Folder, "c:", "Handbook.txt"))
+        Download(1)
+        Assert.Equal("The staff handbook.", File.ReadAllText(Path.Combine(UI.Folder, "c:", "Handbook.txt")))
+
+        ' A file that can't be written (a folder has its name) is left out and the program goes on.
+        Dim taken = Directory.CreateDirectory(Path.Combine(UI.Folder, "c:", "Budget.txt")).FullName
+        Download(0)
+        Directory.Delete(taken)
+
+        ' Through a site that asks for the SharePoint login, a file larger than 100 KB comes down whole.
+        Dim large = New String("x"c, 150000)
+        Dim site As New HttpListener With {.AuthenticationSchemes = AuthenticationSchemes.Basic}
+        Dim address = "http://127.0.0.1:" & (New Uri(Service.Prefix).Port + 500)
+        site.Prefixes.Add(address & "/")
+        site.Start()
+        Dim server As New Threading.Thread(Sub() ServeWithLogin(site, "ada", large)) With {.IsBackground = True}
+        server.Start()
+        Try
+            SharePointLogin(address, "ada", "pw1")
+            UI.Run(Sub() UI.Control(Of ListBox)("i_sp_list").SelectedIndex = 1)
+            Download(1)
+        Finally
+            site.Stop()
+        End Try
+        Assert.Equal(large, File.ReadAllText(Path.Combine(UI.Folder, "c:", "Handbook.txt")))
+    End Sub
+
+    Private Shared Sub Download(ByVal row As Integer)
         UI.Run(Sub()
                    Dim grid = UI.Control(Of DataGridView)("o_list_content")
                    grid.ClearSelection()
-                   grid.Rows(1).Selected = True
+                   grid.Rows(row).Selected = True
                    UI.Click(UI.Main.b_download_file)
                End Sub)
-        Assert.Equal("The staff handbook.", File.ReadAllText(Path.Combine(UI.Folder, "c:", "Handbook.txt")))
+    End Sub
+
+    ''' <summary>
+    ''' Answers as a SharePoint site that takes only the given user: its SOAP calls go on to the
+    ''' stand-in, and every document is the given content.
+    ''' </summary>
+    Private Shared Sub ServeWithLogin(ByVal site As HttpListener, ByVal user As String, ByVal content As String)
+        Try
+            Do
+                Dim ctx = site.GetContext()
+                Dim reply() As Byte = {}
+                If ctx.User Is Nothing OrElse ctx.User.Identity.Name <> user Then
+                    ctx.Response.StatusCode = 401
+                    ctx.Response.AddHeader("WWW-Authenticate", "Basic realm=""site""")
+                ElseIf ctx.Request.HttpMethod = "POST" Then
+                    Using client As New WebClient()
+                        client.Headers("Content-Type") = ctx.Request.ContentType
+                        client.Headers("SOAPAction") = ctx.Request.Headers("SOAPAction")
+                        reply = client.UploadData(Service.Prefix.TrimEnd("/"c) & ctx.Request.RawUrl, New BinaryReader(ctx.Request.InputStream).ReadBytes(CInt(ctx.Request.ContentLength64)))
+                        ctx.Response.ContentType = client.ResponseHeaders("Content-Type")
+                    End Using
+                Else
+                    reply = Text.Encoding.UTF8.GetBytes(content)
+                End If
+                ctx.Response.OutputStream.Write(reply, 0, reply.Length)
+                ctx.Response.Close()
+            Loop
+        Catch ex As HttpListenerException
+        Catch ex As ObjectDisposedException
+        End Try
     End Sub
 
     <Fact>
@@ -346,6 +450,11 @@ Public Class ProfileTests
         fields.LoadXml("<Fields><Field Name=""Title"" StaticName=""Title"" DisplayName=""Title"" Type=""Text"" /><Field Name=""LinkFilename"" StaticName=""LinkFilename"" DisplayName=""Name"" Type=""Computed"" /><Field Name=""ContentTypeId"" StaticName=""ContentTypeId"" DisplayName=""Content Type ID"" Type=""ContentTypeId"" /></Fields>")
         Dim result = XElement.Parse(frmMainPage.FormatToAllXML(fields.DocumentElement))
         Assert.Equal({"Title"}, result.Elements().Select(Function(f) f.Attribute("StaticName").Value).ToArray())
+
+        ' A display name with markup characters comes back as it is.
+        fields.DocumentElement.FirstChild.Attributes("DisplayName").Value = "R&D <""Budget"">"
+        result = XElement.Parse(frmMainPage.FormatToAllXML(fields.DocumentElement))
+        Assert.Equal("R&D <""Budget"">", result.Elements().Single().Attribute("DisplayName").Value)
     End Sub
 
     <Fact>
@@ -360,7 +469,7 @@ Public Class ProfileTests
         Dim dialog = UI.Dialog(Of frmSPLogin)()
         UI.Run(Sub()
                    dialog.i_sp_site_url.Text = SiteUrl
-                   CType(GetType(frmSPLogin).GetProperty("o_current_credentials", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog), RadioButton).Checked = True
+                   DialogControl(Of RadioButton)(dialog, "o_current_credentials").Checked = True
                    UI.Click(dialog.b_sharepoint_login_2)
                End Sub)
         UI.Wait(r)
