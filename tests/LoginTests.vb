@@ -1,5 +1,5 @@
 Imports SPCollectorAdmin
-Imports Rijndael = SPCollectorAdmin.MyModule.RijndaelSimple
+Imports Rijndael = SPCollectorAdmin.Encryption.RijndaelSimple
 
 Public Class LoginTests
 

@@ -1,5 +1,5 @@
 Imports SPCollectorAdmin
-Imports Rijndael = SPCollectorAdmin.MyModule.RijndaelSimple
+Imports Rijndael = SPCollectorAdmin.Encryption.RijndaelSimple
 
 ''' <summary>The rules the data service jobs rest on.</summary>
 Public Class RulesTests

@@ -1,5 +1,5 @@
 Imports SPCollectorAdmin
-Imports Rijndael = SPCollectorAdmin.MyModule.RijndaelSimple
+Imports Rijndael = SPCollectorAdmin.Encryption.RijndaelSimple
 
 ''' <summary>Help, About, the Setup tab and the Web Site tab.</summary>
 Public Class SetupTests

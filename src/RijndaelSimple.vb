@@ -2,7 +2,7 @@ Imports System.Security.Cryptography
 Imports System.IO
 Imports System.Text
 
-Module MyModule
+Module Encryption
 
     Public Class RijndaelSimple
 
