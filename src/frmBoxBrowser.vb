@@ -81,7 +81,7 @@ Public Class frmBoxBrowser
     End Sub
 
 
-    Private Sub frmBrowser_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmBoxBrowser_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         ' The form starts minimized, so sign-in begins without a visible window.
         WebBrowser1.Navigate(New Uri(frmMainPage.box_authentication_url))

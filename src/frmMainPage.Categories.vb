@@ -11,7 +11,7 @@ Partial Public Class frmMainPage
     Inherits System.Windows.Forms.Form
 
     Private Sub remove_non_library_lists()
-        Debug.Print("Private Sub populate_column_list")
+        Debug.Print("Private Sub remove_non_library_lists")
         Dim xmlns As String
         Dim listName As String
         Dim viewName As String
@@ -326,11 +326,11 @@ Partial Public Class frmMainPage
         Return ""
     End Function
 
-    Private Sub o_document_category_SelectedIndexChanged(sender As Object, e As EventArgs) Handles i_document_category.SelectedIndexChanged
+    Private Sub i_document_category_SelectedIndexChanged(sender As Object, e As EventArgs) Handles i_document_category.SelectedIndexChanged
         Debug.Print("================================================================================================================================")
         Debug.Print("================================================================================================================================")
         Debug.Print("Starting========================================================================================================================")
-        Debug.Print("Private Sub o_document_category_SelectedIndexChanged")
+        Debug.Print("Private Sub i_document_category_SelectedIndexChanged")
         Dim i As Integer
         Dim l_site As String = ""
         Dim l_cat_name As String = ""
@@ -343,7 +343,7 @@ Partial Public Class frmMainPage
         Dim u_delete_on_removal As String = ""
 
         Dim keeper As String = i_document_category.Text
-        Debug.Print("---------------------------------------Private Sub o_document_category_SelectedIndexChanged---------------------------------------")
+        Debug.Print("---------------------------------------Private Sub i_document_category_SelectedIndexChanged---------------------------------------")
         If keeper <> "" Then
             Try
 

@@ -11,7 +11,7 @@ Partial Public Class frmMainPage
 
     Inherits System.Windows.Forms.Form
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmMainPage_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim xw As XmlTextWriter
 
         generic_functions.obreren_log("SPCA,  ", "")

@@ -674,7 +674,7 @@ Partial Public Class frmMainPage
     ''' Every item is repainted, so the highlight always follows the current selection, including
     ''' selections made in code.
     ''' </summary>
-    Private Sub o_column_names_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles i_column_names.SelectedIndexChanged
+    Private Sub i_column_names_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles i_column_names.SelectedIndexChanged
         For columns = 0 To i_column_names.Items.Count - 1
 
             If i_column_names.Items.Item(columns).Selected = True Then

@@ -1,11 +1,11 @@
 Partial Public NotInheritable Class frmAbout
 
-    Private Sub AboutBox1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAbout_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Centers the dialog on the primary monitor. For example, a width of 1920 and a form width
         ' of 521 gives 960 - 260.5 = 699.5, which rounds to 700 when assigned to Left.
-        Me.Left = CDbl(SystemInformation.PrimaryMonitorSize.Width.ToString) / 2 - Me.Width / 2
-        Me.Top = CDbl(SystemInformation.PrimaryMonitorSize.Height.ToString) / 2 - Me.Height / 2
+        Me.Left = SystemInformation.PrimaryMonitorSize.Width / 2 - Me.Width / 2
+        Me.Top = SystemInformation.PrimaryMonitorSize.Height / 2 - Me.Height / 2
 
         ' Set the title of the form.
         Dim ApplicationTitle As String
