@@ -12,8 +12,7 @@ Public Class frmBoxBrowser
 
         Dim s_login, s_data, s_location, s_value, s_content, s_id, s_xsptask As String
         Dim s_string, s_class, s_sp_dir_name, s_table_name As String
-        Dim tr As System.IO.TextWriter
-        Dim i_length, I As Integer
+        Dim i_length As Integer
         Dim htmlCol As HtmlElementCollection
 
         s_string = ""

@@ -169,19 +169,19 @@ Partial Public Class frmMainPage
             ' are not reset between Profile elements.
             For Each xmlLevel2 As XmlNode In xmlLevel1
                 For i = 0 To xmlLevel2.ChildNodes.Count - 1
-                    If xmlLevel2.ChildNodes.Item(i).Name.ToString = "Site" Then
+                    If xmlLevel2.ChildNodes.Item(i).Name = "Site" Then
                         l_site = xmlLevel2.ChildNodes.Item(i).InnerText
-                    ElseIf xmlLevel2.ChildNodes.Item(i).Name.ToString = "List" Then
+                    ElseIf xmlLevel2.ChildNodes.Item(i).Name = "List" Then
                         l_list_name = xmlLevel2.ChildNodes.Item(i).InnerText
-                    ElseIf xmlLevel2.ChildNodes.Item(i).Name.ToString = "Category" Then
+                    ElseIf xmlLevel2.ChildNodes.Item(i).Name = "Category" Then
                         l_cat_name = xmlLevel2.ChildNodes.Item(i).InnerText
-                    ElseIf xmlLevel2.ChildNodes.Item(i).Name.ToString = "Column" Then
+                    ElseIf xmlLevel2.ChildNodes.Item(i).Name = "Column" Then
                         ' The site, list and category must match exactly, and the comparison is
                         ' case-sensitive.
                         If i_sp_site_url.Text = l_site And i_sp_list.Text = l_list_name And i_document_category.Text = l_cat_name Then
                             For i2 = 0 To xmlLevel2.ChildNodes.Item(i).Attributes.Count - 1
-                                attrib_name = xmlLevel2.ChildNodes.Item(i).Attributes.Item(i2).Name.ToString
-                                attrib_value = xmlLevel2.ChildNodes.Item(i).Attributes.Item(i2).Value.ToString
+                                attrib_name = xmlLevel2.ChildNodes.Item(i).Attributes.Item(i2).Name
+                                attrib_value = xmlLevel2.ChildNodes.Item(i).Attributes.Item(i2).Value
                                 If attrib_name = "StaticName" Then
                                     For i3 = 0 To i_column_names.Items.Count - 1
                                         ' Column 1 of each row holds the StaticName. Matching rows
@@ -233,11 +233,11 @@ Partial Public Class frmMainPage
             Dim xmlLevel1 As XmlNodeList = sp_xml_profile.GetElementsByTagName("Profile")
             For Each xmlLevel2 As XmlNode In xmlLevel1
                 For i = 0 To xmlLevel2.ChildNodes.Count - 1
-                    If xmlLevel2.ChildNodes.Item(i).Name.ToString = "Site" Then
+                    If xmlLevel2.ChildNodes.Item(i).Name = "Site" Then
                         l_site = xmlLevel2.ChildNodes.Item(i).InnerText
-                    ElseIf xmlLevel2.ChildNodes.Item(i).Name.ToString = "List" Then
+                    ElseIf xmlLevel2.ChildNodes.Item(i).Name = "List" Then
                         l_list_name = xmlLevel2.ChildNodes.Item(i).InnerText
-                    ElseIf xmlLevel2.ChildNodes.Item(i).Name.ToString = "Category" Then
+                    ElseIf xmlLevel2.ChildNodes.Item(i).Name = "Category" Then
                         strg = GetValuefromSelected(i_sp_list.SelectedItem, "Title")
                         ' A category counts only after a non-empty Site and List have appeared
                         ' before it in the same file.
@@ -293,13 +293,13 @@ Partial Public Class frmMainPage
             For Each xmlLevel2 As XmlNode In xmlLevel1
                 l_site = "" : u_list_name = "" : l_actual_name = "" : l_cat_name = ""
                 For i = 0 To xmlLevel2.ChildNodes.Count - 1
-                    If xmlLevel2.ChildNodes.Item(i).Name.ToString = "Site" Then
+                    If xmlLevel2.ChildNodes.Item(i).Name = "Site" Then
                         l_site = xmlLevel2.ChildNodes.Item(i).InnerText
-                    ElseIf xmlLevel2.ChildNodes.Item(i).Name.ToString = "List" Then
+                    ElseIf xmlLevel2.ChildNodes.Item(i).Name = "List" Then
                         u_list_name = xmlLevel2.ChildNodes.Item(i).InnerText
-                    ElseIf xmlLevel2.ChildNodes.Item(i).Name.ToString = "Actual_List" Then
+                    ElseIf xmlLevel2.ChildNodes.Item(i).Name = "Actual_List" Then
                         l_actual_name = xmlLevel2.ChildNodes.Item(i).InnerText
-                    ElseIf xmlLevel2.ChildNodes.Item(i).Name.ToString = "Category" Then
+                    ElseIf xmlLevel2.ChildNodes.Item(i).Name = "Category" Then
                         l_cat_name = xmlLevel2.ChildNodes.Item(i).InnerText
                     Else
                     End If
@@ -356,18 +356,18 @@ Partial Public Class frmMainPage
                 l_cat_name = ""
                 For Each xmlLevel2 As XmlNode In xmlLevel1
                     For i = 0 To xmlLevel2.ChildNodes.Count - 1
-                        If xmlLevel2.ChildNodes.Item(i).Name.ToString = "Site" Then
+                        If xmlLevel2.ChildNodes.Item(i).Name = "Site" Then
                             l_site = xmlLevel2.ChildNodes.Item(i).InnerText
-                        ElseIf xmlLevel2.ChildNodes.Item(i).Name.ToString = "List" Then
+                        ElseIf xmlLevel2.ChildNodes.Item(i).Name = "List" Then
                             l_list_name = xmlLevel2.ChildNodes.Item(i).InnerText
-                        ElseIf xmlLevel2.ChildNodes.Item(i).Name.ToString = "View_Name" Then
+                        ElseIf xmlLevel2.ChildNodes.Item(i).Name = "View_Name" Then
                             ' u_view_name and u_delete_on_removal are not cleared between
                             ' Profiles, so a Profile without these elements keeps the previous
                             ' Profile's values.
                             u_view_name = xmlLevel2.ChildNodes.Item(i).InnerText
-                        ElseIf xmlLevel2.ChildNodes.Item(i).Name.ToString = "Category" Then
+                        ElseIf xmlLevel2.ChildNodes.Item(i).Name = "Category" Then
                             l_cat_name = xmlLevel2.ChildNodes.Item(i).InnerText
-                        ElseIf xmlLevel2.ChildNodes.Item(i).Name.ToString = "Document_Removal" Then
+                        ElseIf xmlLevel2.ChildNodes.Item(i).Name = "Document_Removal" Then
                             u_delete_on_removal = xmlLevel2.ChildNodes.Item(i).InnerText
                         Else
                         End If

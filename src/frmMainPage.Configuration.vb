@@ -222,11 +222,11 @@ Partial Public Class frmMainPage
 
             For Each N In NL
                 For this_index2 = 0 To N.ChildNodes.Count - 1
-                    If N.ChildNodes.Item(this_index2).Name.ToString = "Site_ID" Then
+                    If N.ChildNodes.Item(this_index2).Name = "Site_ID" Then
                         this_store_number = N.ChildNodes.Item(this_index2).InnerText
                     End If
 
-                    If N.ChildNodes.Item(this_index2).Name.ToString = "Profile_Folder" Then
+                    If N.ChildNodes.Item(this_index2).Name = "Profile_Folder" Then
                         If this_store_number = i_site_id.Text Then
                             If IO.Directory.Exists(N.ChildNodes.Item(this_index2).InnerText) Then
                                 i_profile_folder.Text = N.ChildNodes.Item(this_index2).InnerText
@@ -336,12 +336,12 @@ Partial Public Class frmMainPage
 
             For Each N In NL
                 For this_index2 = 0 To N.ChildNodes.Count - 1
-                    If N.ChildNodes.Item(this_index2).Name.ToString = "Site_ID" Then
+                    If N.ChildNodes.Item(this_index2).Name = "Site_ID" Then
                         this_store_number = N.ChildNodes.Item(this_index2).InnerText
                     End If
                     If this_store_number = i_site_id.Text Then
                         'Category Approval list
-                        If N.ChildNodes.Item(this_index2).Name.ToString = "Enable_Category_Approval" Then
+                        If N.ChildNodes.Item(this_index2).Name = "Enable_Category_Approval" Then
                             If LCase(N.ChildNodes.Item(this_index2).InnerText) = "yes" Then
                                 i_category_approval_list.Enabled = True
 
@@ -351,14 +351,14 @@ Partial Public Class frmMainPage
                             End If
                         End If
 
-                        If N.ChildNodes.Item(this_index2).Name.ToString = "Approval" Then
+                        If N.ChildNodes.Item(this_index2).Name = "Approval" Then
                             this_category = ""
                             this_list_type = ""
                             this_email = ""
                             this_pending = ""
                             For this_index3 = 0 To N.ChildNodes.Item(this_index2).Attributes.Count - 1
-                                this_attribute = N.ChildNodes.Item(this_index2).Attributes.Item(this_index3).Name.ToString
-                                this_value = N.ChildNodes.Item(this_index2).Attributes.Item(this_index3).Value.ToString
+                                this_attribute = N.ChildNodes.Item(this_index2).Attributes.Item(this_index3).Name
+                                this_value = N.ChildNodes.Item(this_index2).Attributes.Item(this_index3).Value
                                 If this_attribute = "Category" Then
                                     this_category = this_value
                                 End If

@@ -38,10 +38,6 @@ Partial Public Class frmMainPage
         Dim t As String = ""
         Dim ar As String = ""
 
-        Dim table_exists As Boolean
-
-        Dim ct_filename As String
-
         Dim tempstr As String
         Dim tempstr2 As String
 
@@ -51,27 +47,15 @@ Partial Public Class frmMainPage
 
         Dim temp_fn As String
 
-        Dim source_fn As String
-        Dim destination_fn As String
-
-        Dim ext_list As String
         Dim b_list As String
         Dim c_list As String
         Dim e_mail As String
-        Dim v_list As String
         Dim i_list As String
         Dim l_list As String
         Dim x_list As String
 
-        Dim new_b_list As String
-        Dim new_c_list As String
-        Dim new_e_mail As String
-        Dim new_v_list As String
         Dim new_i_list As String
-        Dim new_l_list As String
-        Dim new_x_list As String
 
-        Dim a_list As String
         Dim credentials_array(,) As String
 
         Dim source_max As Integer
@@ -97,15 +81,11 @@ Partial Public Class frmMainPage
         ReDim column_array(source_max, 100, 3)
         ReDim credentials_array(source_max, 4)
 
-        Dim my_bool As Boolean
-
         ' 0 lets the profile file rewrite run, -1 (pending uploads) blocks it. As an Integer it
         ' starts at 0 before anything sets it.
-        Dim docuemnt_is_removed As Integer
+        Dim document_is_removed As Integer
 
-        Dim docuemnt_is_removed_cnt As Integer
-
-        Dim inner_join As String
+        Dim document_is_removed_cnt As Integer
 
         Dim document_uploads_folder As String
 
@@ -134,7 +114,7 @@ Partial Public Class frmMainPage
                 webdata_sql &= "and " & random_and_for_query()
                 My.Forms.webdata.ShowDialog()
 
-                docuemnt_is_removed_cnt = 0
+                document_is_removed_cnt = 0
 
                 If webdata_rowcnt > 0 Then
 
@@ -163,17 +143,17 @@ Partial Public Class frmMainPage
 
                         For seq = i_uploaded_file_list.Items.Count - 1 To 0 Step -1
                             If InStr(i_uploaded_file_list.Items(seq), temp_fn) > 0 Then
-                                docuemnt_is_removed_cnt = -1
+                                document_is_removed_cnt = -1
                                 Exit For
                             End If
                         Next
 
-                        If docuemnt_is_removed_cnt = -1 Then
+                        If document_is_removed_cnt = -1 Then
                             Exit For
                         End If
                     Next
 
-                    If docuemnt_is_removed_cnt = 0 Then
+                    If document_is_removed_cnt = 0 Then
                         System.Threading.Thread.Sleep(500)
                         ' Marks every document of the category for removal in one update; the
                         ' category name has its quotes doubled for the same reason as the query
@@ -190,9 +170,9 @@ Partial Public Class frmMainPage
                             Kill(tempstr2)
                         End If
 
-                        docuemnt_is_removed = 0
+                        document_is_removed = 0
                     Else
-                        docuemnt_is_removed = -1
+                        document_is_removed = -1
                         MsgBox("This profile cannot be deleted at the current time.  There are pending transactions that have to be processed first.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Pending File Transaction")
                     End If
                 Else
@@ -202,10 +182,10 @@ Partial Public Class frmMainPage
                     My.Forms.webdata.ShowDialog()
                 End If
 
-                ' docuemnt_is_removed starts at 0, so when the folder query returns no rows the
+                ' document_is_removed starts at 0, so when the folder query returns no rows the
                 ' profile file is still rewritten and the form reset here. Only the pending-upload
                 ' case (-1) stops this block.
-                If docuemnt_is_removed = 0 Then
+                If document_is_removed = 0 Then
 
                     ' The profile file and its temporary copy sit side by side, e.g.
                     ' C:\P\MDPSPCA_7_u1.xml and C:\P\new_MDPSPCA_7_u1.xml for site 7 and Windows
@@ -231,8 +211,6 @@ Partial Public Class frmMainPage
                                     Dim node As XmlNode
                                     Dim nodelist As XmlNodeList
 
-                                    Dim c_node As XmlNode
-
                                     document.Load(t)
 
                                     nodelist = document.GetElementsByTagName("Profile")
@@ -253,7 +231,7 @@ Partial Public Class frmMainPage
                                         c_list = ""
                                         l_list = ""
 
-                                        docuemnt_is_removed_cnt = 0
+                                        document_is_removed_cnt = 0
 
                                         If node.NodeType <> XmlNodeType.XmlDeclaration Then
 
@@ -268,58 +246,58 @@ Partial Public Class frmMainPage
                                             ' load. A repeated element overwrites the earlier one.
                                             For x = 0 To node.ChildNodes.Count - 1 Step 1
 
-                                                If node.ChildNodes.Item(x).Name.ToString = "Site" Then
+                                                If node.ChildNodes.Item(x).Name = "Site" Then
                                                     b_list = node.ChildNodes.Item(x).InnerText
 
                                                     site_array(source_max, 0) = b_list
                                                 End If
 
-                                                If node.ChildNodes.Item(x).Name.ToString = "List" Then
+                                                If node.ChildNodes.Item(x).Name = "List" Then
                                                     c_list = node.ChildNodes.Item(x).InnerText
                                                     site_array(source_max, 1) = c_list
                                                 End If
 
-                                                If node.ChildNodes.Item(x).Name.ToString = "Category" Then
+                                                If node.ChildNodes.Item(x).Name = "Category" Then
                                                     l_list = node.ChildNodes.Item(x).InnerText
                                                     site_array(source_max, 2) = l_list
                                                 End If
 
-                                                If node.ChildNodes.Item(x).Name.ToString = "Source" Then
+                                                If node.ChildNodes.Item(x).Name = "Source" Then
                                                     x_list = node.ChildNodes.Item(x).InnerText
                                                     site_array(source_max, 3) = x_list
                                                 End If
 
-                                                If node.ChildNodes.Item(x).Name.ToString = "Approval_Email_Address" Then
+                                                If node.ChildNodes.Item(x).Name = "Approval_Email_Address" Then
                                                     e_mail = node.ChildNodes.Item(x).InnerText
                                                     site_array(source_max, 4) = e_mail
                                                 End If
 
-                                                If node.ChildNodes.Item(x).Name.ToString = "View_Name" Then
+                                                If node.ChildNodes.Item(x).Name = "View_Name" Then
                                                     new_i_list = node.ChildNodes.Item(x).InnerText
                                                     site_array(source_max, 5) = new_i_list
                                                 End If
 
-                                                If node.ChildNodes.Item(x).Name.ToString = "View_GUID" Then
+                                                If node.ChildNodes.Item(x).Name = "View_GUID" Then
                                                     i_list = node.ChildNodes.Item(x).InnerText
                                                     site_array(source_max, 6) = i_list
                                                 End If
 
-                                                If node.ChildNodes.Item(x).Name.ToString = "Actual_List" Then
+                                                If node.ChildNodes.Item(x).Name = "Actual_List" Then
                                                     site_array(source_max, 7) = node.ChildNodes.Item(x).InnerText
                                                 End If
 
-                                                If node.ChildNodes.Item(x).Name.ToString = "Document_Removal" Then
+                                                If node.ChildNodes.Item(x).Name = "Document_Removal" Then
                                                     site_array(source_max, 8) = node.ChildNodes.Item(x).InnerText
                                                 End If
 
-                                                Select Case node.ChildNodes.Item(x).Name.ToString
+                                                Select Case node.ChildNodes.Item(x).Name
 
                                                     Case "Credentials"
                                                         'Get the specified attribute.
                                                         Dim y As Integer
                                                         For y = 0 To node.ChildNodes.Item(x).Attributes.Count - 1 Step 1
-                                                            tempstr2 = node.ChildNodes.Item(x).Attributes.Item(y).Name.ToString
-                                                            tempstr = node.ChildNodes.Item(x).Attributes.Item(y).Value.ToString
+                                                            tempstr2 = node.ChildNodes.Item(x).Attributes.Item(y).Name
+                                                            tempstr = node.ChildNodes.Item(x).Attributes.Item(y).Value
 
                                                             If LCase(tempstr2) = "type" Then
                                                                 credentials_array(source_max, 0) = tempstr
@@ -343,8 +321,8 @@ Partial Public Class frmMainPage
                                                         'Get the specified attribute.
                                                         Dim y As Integer
                                                         For y = 0 To node.ChildNodes.Item(x).Attributes.Count - 1 Step 1
-                                                            tempstr2 = node.ChildNodes.Item(x).Attributes.Item(y).Name.ToString
-                                                            tempstr = node.ChildNodes.Item(x).Attributes.Item(y).Value.ToString
+                                                            tempstr2 = node.ChildNodes.Item(x).Attributes.Item(y).Name
+                                                            tempstr = node.ChildNodes.Item(x).Attributes.Item(y).Value
 
                                                             If LCase(tempstr2) = "column" Then
                                                                 filter_array(source_max, 0, 0) = tempstr
@@ -371,8 +349,8 @@ Partial Public Class frmMainPage
                                                         'Get the specified attribute.
                                                         Dim y As Integer
                                                         For y = 0 To node.ChildNodes.Item(x).Attributes.Count - 1 Step 1
-                                                            tempstr2 = node.ChildNodes.Item(x).Attributes.Item(y).Name.ToString
-                                                            tempstr = node.ChildNodes.Item(x).Attributes.Item(y).Value.ToString
+                                                            tempstr2 = node.ChildNodes.Item(x).Attributes.Item(y).Name
+                                                            tempstr = node.ChildNodes.Item(x).Attributes.Item(y).Value
 
                                                             If LCase(tempstr2) = "column" Then
                                                                 filter_array(source_max, 1, 0) = tempstr
@@ -402,8 +380,8 @@ Partial Public Class frmMainPage
                                                         c = c + 1
 
                                                         For y = 0 To node.ChildNodes.Item(x).Attributes.Count - 1 Step 1
-                                                            tempstr2 = node.ChildNodes.Item(x).Attributes.Item(y).Name.ToString
-                                                            tempstr = node.ChildNodes.Item(x).Attributes.Item(y).Value.ToString
+                                                            tempstr2 = node.ChildNodes.Item(x).Attributes.Item(y).Name
+                                                            tempstr = node.ChildNodes.Item(x).Attributes.Item(y).Value
 
                                                             If LCase(tempstr2) = "displayname" Then
                                                                 column_array(source_max, c, 0) = tempstr

@@ -5,7 +5,6 @@ Imports System.Net.Mail
 Imports System.IO
 Imports System.Xml
 Imports System.Security.Cryptography
-Imports Box.V2
 
 
 Partial Public Class frmMainPage
@@ -51,11 +50,11 @@ Partial Public Class frmMainPage
                         Dim node_item As XmlNode
                         For Each node_item In itemList
                             For i = 0 To node_item.ChildNodes.Count - 1
-                                temp_value = node_item.ChildNodes.Item(i).Name.ToString
+                                temp_value = node_item.ChildNodes.Item(i).Name
                                 If temp_value = "File" Then
                                     For j = 0 To node_item.ChildNodes.Item(i).Attributes.Count - 1
-                                        mdp_whitespace = node_item.ChildNodes.Item(i).Attributes.Item(j).Name.ToString
-                                        temp_value = node_item.ChildNodes.Item(i).Attributes.Item(j).Value.ToString
+                                        mdp_whitespace = node_item.ChildNodes.Item(i).Attributes.Item(j).Name
+                                        temp_value = node_item.ChildNodes.Item(i).Attributes.Item(j).Value
                                         If mdp_whitespace = "Original_Name" Then old_original_file_name = temp_value
                                         If mdp_whitespace = "MDP_Name" Then old_mdp_file_name = temp_value
                                         If mdp_whitespace = "Category" Then old_category = temp_value
@@ -136,8 +135,8 @@ Partial Public Class frmMainPage
                         source_xml = ""
 
                         For j = 0 To node_item.ChildNodes.Item(i).Attributes.Count - 1
-                            mdp_whitespace = node_item.ChildNodes.Item(i).Attributes.Item(j).Name.ToString
-                            temp_value = node_item.ChildNodes.Item(i).Attributes.Item(j).Value.ToString
+                            mdp_whitespace = node_item.ChildNodes.Item(i).Attributes.Item(j).Name
+                            temp_value = node_item.ChildNodes.Item(i).Attributes.Item(j).Value
 
                             If mdp_whitespace = "Original_Name" Then original_xml_name = temp_value
                             If mdp_whitespace = "MDP_Name" Then mdp_xml_name = temp_value

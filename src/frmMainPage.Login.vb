@@ -3,7 +3,6 @@ Imports System.Web.Services.Protocols
 Imports System.Xml
 
 Imports BoxSync.Core
-Imports BoxSync.Core.BoxServices
 
 Partial Public Class frmMainPage
     Inherits System.Windows.Forms.Form
@@ -213,11 +212,11 @@ Partial Public Class frmMainPage
 
                         ' Save Site Information
                         If n_site_found = 0 Then
-                            'Create an XML Docuement and load MDPSPCAconfig.xml  into it
+                            'Create an XML Document and load MDPSPCAconfig.xml  into it
                             xmlDoc = New XmlDocument()
                             xmlDoc.Load(Application.StartupPath & "\MDPSPCAconfig.xml")
 
-                            'Get a pointer to the DocuemntElement of this Docuemnt (the root node)
+                            'Get a pointer to the DocumentElement of this Document (the root node)
                             rootNode = xmlDoc.DocumentElement
 
 
@@ -264,30 +263,30 @@ Partial Public Class frmMainPage
                                 For n_field_name_cnt = 0 To node.ChildNodes.Count - 1
 
                                     ' Find Site ID Node and Assign Data
-                                    If node.ChildNodes.Item(n_field_name_cnt).Name.ToString() = "Site_ID" Then
+                                    If node.ChildNodes.Item(n_field_name_cnt).Name = "Site_ID" Then
                                         site_list = node.ChildNodes.Item(n_field_name_cnt).InnerText
                                     End If
 
                                     ' Update Data
                                     If site_list = i_site_id.Text Then
                                         ' Site Name
-                                        If node.ChildNodes.Item(n_field_name_cnt).Name.ToString() = "Site_Name" Then
+                                        If node.ChildNodes.Item(n_field_name_cnt).Name = "Site_Name" Then
                                             s_site_name = node.ChildNodes.Item(n_field_name_cnt).InnerText
                                             n_site_name = -1
                                         End If
 
                                         ' Account ID
-                                        If node.ChildNodes.Item(n_field_name_cnt).Name.ToString() = "User_ID" Then
+                                        If node.ChildNodes.Item(n_field_name_cnt).Name = "User_ID" Then
                                             node.ChildNodes.Item(n_field_name_cnt).InnerText = s_account_id_coded
                                         End If
 
                                         ' Account Pass
-                                        If node.ChildNodes.Item(n_field_name_cnt).Name.ToString() = "User_Password" Then
+                                        If node.ChildNodes.Item(n_field_name_cnt).Name = "User_Password" Then
                                             node.ChildNodes.Item(n_field_name_cnt).InnerText = s_account_password_coded
                                         End If
 
                                         ' Profile Folder
-                                        If node.ChildNodes.Item(n_field_name_cnt).Name.ToString() = "Profile_Folder" Then
+                                        If node.ChildNodes.Item(n_field_name_cnt).Name = "Profile_Folder" Then
                                             node.ChildNodes.Item(n_field_name_cnt).InnerText = i_profile_folder.Text
                                         End If
                                     End If
@@ -298,7 +297,7 @@ Partial Public Class frmMainPage
                                 For n_field_name_cnt = 0 To node.ChildNodes.Count - 1
 
                                     ' If Site Name exists then go to next record
-                                    If node.ChildNodes.Item(n_field_name_cnt).Name.ToString() = "Site_Name" Then
+                                    If node.ChildNodes.Item(n_field_name_cnt).Name = "Site_Name" Then
                                         n_site_name = -1
                                         Exit For
                                     End If
@@ -477,7 +476,7 @@ Partial Public Class frmMainPage
 
 
                                 ' Check for Element Name
-                                s_field_name = node.ChildNodes.Item(n_cnt).Name.ToString()
+                                s_field_name = node.ChildNodes.Item(n_cnt).Name
 
                                 ' Found Element Name
                                 If s_field_name = "File" Then
@@ -485,8 +484,8 @@ Partial Public Class frmMainPage
                                     ' Find attribute and value for file entry
                                     For n_cnt2 = 0 To node.ChildNodes.Item(n_cnt).Attributes.Count - 1
 
-                                        s_field_name = node.ChildNodes.Item(n_cnt).Attributes.Item(n_cnt2).Name.ToString()
-                                        filename = node.ChildNodes.Item(n_cnt).Attributes.Item(n_cnt2).Value.ToString()
+                                        s_field_name = node.ChildNodes.Item(n_cnt).Attributes.Item(n_cnt2).Name
+                                        filename = node.ChildNodes.Item(n_cnt).Attributes.Item(n_cnt2).Value
 
                                         If s_field_name = "MDP_Name" Then
                                             i_uploaded_file_list.Items.Add(filename)

@@ -357,8 +357,8 @@ Partial Public Class frmMainPage
             ' Profile nodes, so a Profile lacking one of them reuses the previous Profile's value.
             For Each oNode As XmlNode In nl2
                 For field_name_cnt = 0 To oNode.ChildNodes.Count - 1
-                    column_length = oNode.ChildNodes.Item(field_name_cnt).Name.ToString
-                    column_name = oNode.ChildNodes.Item(field_name_cnt).Name.ToString
+                    column_length = oNode.ChildNodes.Item(field_name_cnt).Name
+                    column_name = oNode.ChildNodes.Item(field_name_cnt).Name
 
                     If column_name = "Site" Then
                         columnsfound = -1
@@ -389,8 +389,8 @@ Partial Public Class frmMainPage
                                        i_sp_site_url.Text = site_url Then
                                         For attribute_cnt = 0 To oNode.ChildNodes.Item(field_name_cnt).Attributes.Count - 1
 
-                                            attribute_name = oNode.ChildNodes.Item(field_name_cnt).Attributes.Item(attribute_cnt).Name.ToString
-                                            column_value = oNode.ChildNodes.Item(field_name_cnt).Attributes.Item(attribute_cnt).Value.ToString()
+                                            attribute_name = oNode.ChildNodes.Item(field_name_cnt).Attributes.Item(attribute_cnt).Name
+                                            column_value = oNode.ChildNodes.Item(field_name_cnt).Attributes.Item(attribute_cnt).Value
 
                                             If attribute_name = "Type" Then
                                                 ' Any Type other than "Custom" selects the
@@ -430,8 +430,8 @@ Partial Public Class frmMainPage
 
                                             For attribute_cnt = 0 To oNode.ChildNodes.Item(field_name_cnt).Attributes.Count - 1
 
-                                                attribute_name = oNode.ChildNodes.Item(field_name_cnt).Attributes.Item(attribute_cnt).Name.ToString
-                                                column_value = oNode.ChildNodes.Item(field_name_cnt).Attributes.Item(attribute_cnt).Value.ToString()
+                                                attribute_name = oNode.ChildNodes.Item(field_name_cnt).Attributes.Item(attribute_cnt).Name
+                                                column_value = oNode.ChildNodes.Item(field_name_cnt).Attributes.Item(attribute_cnt).Value
 
                                                 If attribute_name = "StaticName" Then
                                                     For columns = 0 To i_column_names.Items.Count - 1
@@ -520,7 +520,7 @@ Partial Public Class frmMainPage
             For Each oNode As XmlNode In nl2
                 For field_name_cnt = 0 To oNode.ChildNodes.Count - 1
 
-                    column_name = oNode.ChildNodes.Item(field_name_cnt).Name.ToString
+                    column_name = oNode.ChildNodes.Item(field_name_cnt).Name
 
                     If column_name = "Site" Then
                         site_name = oNode.ChildNodes.Item(field_name_cnt).InnerText
@@ -533,8 +533,8 @@ Partial Public Class frmMainPage
                             Else
                                 If column_name = "Filter1" Then
                                     For attribute_cnt = 0 To oNode.ChildNodes.Item(field_name_cnt).Attributes.Count - 1
-                                        attribute_name = oNode.ChildNodes.Item(field_name_cnt).Attributes.Item(attribute_cnt).Name.ToString
-                                        column_value = oNode.ChildNodes.Item(field_name_cnt).Attributes.Item(attribute_cnt).Value.ToString()
+                                        attribute_name = oNode.ChildNodes.Item(field_name_cnt).Attributes.Item(attribute_cnt).Name
+                                        column_value = oNode.ChildNodes.Item(field_name_cnt).Attributes.Item(attribute_cnt).Value
 
                                         If attribute_name = "Column" Then
                                             x_column1_name = column_value
@@ -553,8 +553,8 @@ Partial Public Class frmMainPage
                                 Else
                                     If column_name = "Filter2" Then
                                         For attribute_cnt = 0 To oNode.ChildNodes.Item(field_name_cnt).Attributes.Count - 1
-                                            attribute_name = oNode.ChildNodes.Item(field_name_cnt).Attributes.Item(attribute_cnt).Name.ToString
-                                            column_value = oNode.ChildNodes.Item(field_name_cnt).Attributes.Item(attribute_cnt).Value.ToString()
+                                            attribute_name = oNode.ChildNodes.Item(field_name_cnt).Attributes.Item(attribute_cnt).Name
+                                            column_value = oNode.ChildNodes.Item(field_name_cnt).Attributes.Item(attribute_cnt).Value
 
                                             If attribute_name = "Column" Then
                                                 x_column2_name = column_value

@@ -27,10 +27,7 @@ Partial Public Class frmMainPage
         Dim current_attr_name As String = ""
         Dim x As Integer
         Dim y As Integer
-        Dim z As Integer
         Dim parent_index As Integer
-        Dim k As String
-        Dim j As String
         Dim t As Integer
         Dim root_context_key As String = ""
         Dim root_site_node_name As String = ""
@@ -167,49 +164,49 @@ Partial Public Class frmMainPage
                     ' the rewrite loop below writes no Column elements.
                     x = -1
                     For index As Integer = 0 To parent_node.ChildNodes.Count - 1
-                        If parent_node.ChildNodes.Item(index).Name.ToString = "Site" Then
+                        If parent_node.ChildNodes.Item(index).Name = "Site" Then
                             root_site_node_name = parent_node.ChildNodes.Item(index).InnerText
                             parent_array(parent_index, 0) = root_site_node_name
                         End If
-                        If parent_node.ChildNodes.Item(index).Name.ToString = "List" Then
+                        If parent_node.ChildNodes.Item(index).Name = "List" Then
                             root_list_node_name = parent_node.ChildNodes.Item(index).InnerText
                             parent_array(parent_index, 1) = root_list_node_name
                         End If
-                        If parent_node.ChildNodes.Item(index).Name.ToString = "Category" Then
+                        If parent_node.ChildNodes.Item(index).Name = "Category" Then
                             root_category_node_name = parent_node.ChildNodes.Item(index).InnerText
                             parent_array(parent_index, 2) = root_category_node_name
                         End If
-                        If parent_node.ChildNodes.Item(index).Name.ToString = "Source" Then
+                        If parent_node.ChildNodes.Item(index).Name = "Source" Then
                             root_source_node_name = parent_node.ChildNodes.Item(index).InnerText
                             parent_array(parent_index, 3) = root_source_node_name
                         End If
-                        If parent_node.ChildNodes.Item(index).Name.ToString = "Approval_Email_Address" Then
+                        If parent_node.ChildNodes.Item(index).Name = "Approval_Email_Address" Then
                             root_approval_email_address_node_name = parent_node.ChildNodes.Item(index).InnerText
                             parent_array(parent_index, 4) = root_approval_email_address_node_name
                         End If
-                        If parent_node.ChildNodes.Item(index).Name.ToString = "View_Name" Then
+                        If parent_node.ChildNodes.Item(index).Name = "View_Name" Then
                             root_view_node_name = parent_node.ChildNodes.Item(index).InnerText
                             parent_array(parent_index, 5) = root_view_node_name
                         End If
-                        If parent_node.ChildNodes.Item(index).Name.ToString = "View_GUID" Then
+                        If parent_node.ChildNodes.Item(index).Name = "View_GUID" Then
                             root_view_guid_node_name = parent_node.ChildNodes.Item(index).InnerText
                             parent_array(parent_index, 6) = root_view_guid_node_name
                         End If
-                        If parent_node.ChildNodes.Item(index).Name.ToString = "Actual_List" Then
+                        If parent_node.ChildNodes.Item(index).Name = "Actual_List" Then
                             root_actual_list_name = parent_node.ChildNodes.Item(index).InnerText
                             parent_array(parent_index, 7) = root_actual_list_name
                         End If
-                        If parent_node.ChildNodes.Item(index).Name.ToString = "Document_Removal" Then
+                        If parent_node.ChildNodes.Item(index).Name = "Document_Removal" Then
                             root_delete_on_removal = parent_node.ChildNodes.Item(index).InnerText
                             parent_array(parent_index, 8) = root_delete_on_removal
                         End If
                         ' Attribute names are matched case-insensitively through LCase. Names not
                         ' listed are ignored and are not written back.
-                        Select Case parent_node.ChildNodes.Item(index).Name.ToString
+                        Select Case parent_node.ChildNodes.Item(index).Name
                             Case "Credentials"
                                 For index_1 = 0 To parent_node.ChildNodes.Item(index).Attributes.Count - 1
-                                    current_attr_name = parent_node.ChildNodes.Item(index).Attributes.Item(index_1).Name.ToString
-                                    current_node_name = parent_node.ChildNodes.Item(index).Attributes.Item(index_1).Value.ToString
+                                    current_attr_name = parent_node.ChildNodes.Item(index).Attributes.Item(index_1).Name
+                                    current_node_name = parent_node.ChildNodes.Item(index).Attributes.Item(index_1).Value
                                     If LCase(current_attr_name) = "type" Then credential_array(parent_index, 0) = current_node_name
                                     If LCase(current_attr_name) = "domain" Then credential_array(parent_index, 1) = current_node_name
                                     If LCase(current_attr_name) = "user_id" Then credential_array(parent_index, 2) = current_node_name
@@ -218,8 +215,8 @@ Partial Public Class frmMainPage
 
                             Case "Filter1"
                                 For index_1 = 0 To parent_node.ChildNodes.Item(index).Attributes.Count - 1
-                                    current_attr_name = parent_node.ChildNodes.Item(index).Attributes.Item(index_1).Name.ToString
-                                    current_node_name = parent_node.ChildNodes.Item(index).Attributes.Item(index_1).Value.ToString
+                                    current_attr_name = parent_node.ChildNodes.Item(index).Attributes.Item(index_1).Name
+                                    current_node_name = parent_node.ChildNodes.Item(index).Attributes.Item(index_1).Value
                                     If LCase(current_attr_name) = "column" Then filter_array(parent_index, 0, 0) = current_node_name
                                     If LCase(current_attr_name) = "operator" Then filter_array(parent_index, 0, 1) = current_node_name
                                     If LCase(current_attr_name) = "column_value" Then filter_array(parent_index, 0, 2) = current_node_name
@@ -229,8 +226,8 @@ Partial Public Class frmMainPage
 
                             Case "Filter2"
                                 For index_1 = 0 To parent_node.ChildNodes.Item(index).Attributes.Count - 1
-                                    current_attr_name = parent_node.ChildNodes.Item(index).Attributes.Item(index_1).Name.ToString
-                                    current_node_name = parent_node.ChildNodes.Item(index).Attributes.Item(index_1).Value.ToString
+                                    current_attr_name = parent_node.ChildNodes.Item(index).Attributes.Item(index_1).Name
+                                    current_node_name = parent_node.ChildNodes.Item(index).Attributes.Item(index_1).Value
                                     If LCase(current_attr_name) = "column" Then filter_array(parent_index, 1, 0) = current_node_name
                                     If LCase(current_attr_name) = "operator" Then filter_array(parent_index, 1, 1) = current_node_name
                                     If LCase(current_attr_name) = "column_value" Then filter_array(parent_index, 1, 2) = current_node_name
@@ -243,8 +240,8 @@ Partial Public Class frmMainPage
                                 ' start at 0. More than 101 columns overflows column_array.
                                 x = x + 1
                                 For index_1 = 0 To parent_node.ChildNodes.Item(index).Attributes.Count - 1
-                                    current_attr_name = parent_node.ChildNodes.Item(index).Attributes.Item(index_1).Name.ToString
-                                    current_node_name = parent_node.ChildNodes.Item(index).Attributes.Item(index_1).Value.ToString
+                                    current_attr_name = parent_node.ChildNodes.Item(index).Attributes.Item(index_1).Name
+                                    current_node_name = parent_node.ChildNodes.Item(index).Attributes.Item(index_1).Value
                                     If LCase(current_attr_name) = "displayname" Then column_array(parent_index, x, 0) = current_node_name
                                     If LCase(current_attr_name) = "staticname" Then column_array(parent_index, x, 1) = current_node_name
                                     If LCase(current_attr_name) = "type" Then column_array(parent_index, x, 2) = current_node_name

@@ -138,19 +138,19 @@ Partial Public Class frmMainPage
                         If node.NodeType = XmlNodeType.XmlDeclaration Then
                         Else
                             For node_ptr = 0 To node.ChildNodes.Count - 1 Step 1
-                                If node.ChildNodes.Item(node_ptr).Name.ToString = "Site_ID" Then
+                                If node.ChildNodes.Item(node_ptr).Name = "Site_ID" Then
                                     last_site_id = node.ChildNodes.Item(node_ptr).InnerText
                                 End If
-                                If node.ChildNodes.Item(node_ptr).Name.ToString = "Site_Name" Then
+                                If node.ChildNodes.Item(node_ptr).Name = "Site_Name" Then
                                     last_site_name = node.ChildNodes.Item(node_ptr).InnerText
                                 End If
-                                If node.ChildNodes.Item(node_ptr).Name.ToString = "User_ID" Then
+                                If node.ChildNodes.Item(node_ptr).Name = "User_ID" Then
                                     last_user_id = node.ChildNodes.Item(node_ptr).InnerText
                                 End If
-                                If node.ChildNodes.Item(node_ptr).Name.ToString = "User_Password" Then
+                                If node.ChildNodes.Item(node_ptr).Name = "User_Password" Then
                                     last_user_password = node.ChildNodes.Item(node_ptr).InnerText
                                 End If
-                                If node.ChildNodes.Item(node_ptr).Name.ToString = "Profile_Folder" Then
+                                If node.ChildNodes.Item(node_ptr).Name = "Profile_Folder" Then
                                     last_profile_folder = node.ChildNodes.Item(node_ptr).InnerText
                                 End If
                             Next

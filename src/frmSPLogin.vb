@@ -37,9 +37,7 @@ Public Class frmSPLogin
         l_sp_login = ""
         l_sp_password = ""
         Dim l_sp_list_options As String = ""
-        Dim i As Integer
         Dim m As Integer
-        Dim n As Integer
 
         Try
             i_sp_site_url.Items.Clear()
@@ -65,7 +63,7 @@ Public Class frmSPLogin
                 xmlnode = xmldoc.GetElementsByTagName("Profile")
                 For Each xmk As XmlNode In xmlnode
                     For m = 0 To xmk.ChildNodes.Count - 1
-                        l_profile_source = xmk.ChildNodes.Item(m).Name.ToString
+                        l_profile_source = xmk.ChildNodes.Item(m).Name
                         ' Only Site children of Profile elements are listed. Exact duplicates are
                         ' added once, and blank or whitespace-only values are skipped. The
                         ' duplicate test does not trim, so "x" and " x" both appear.
@@ -114,7 +112,6 @@ Public Class frmSPLogin
         Dim i As Integer
         Dim j As Integer
         Dim k As Integer
-        Dim l_profile As String
         Dim l_profile_node As String
         Dim l_profile_node_text As String
         Dim l_profile_node_value As String
@@ -133,8 +130,8 @@ Public Class frmSPLogin
             l_site = ""
             For Each xmk As XmlNode In xmlnode
                 For j = 0 To xmk.ChildNodes.Count - 1
-                    l_profile_node = xmk.ChildNodes.Item(j).Name.ToString
-                    l_profile_node_text = xmk.ChildNodes.Item(j).Name.ToString
+                    l_profile_node = xmk.ChildNodes.Item(j).Name
+                    l_profile_node_text = xmk.ChildNodes.Item(j).Name
                     ' A Credentials element applies to the most recent Site read before it. That
                     ' Site carries over into later Profile elements because l_site and i are never
                     ' reset.
@@ -151,8 +148,8 @@ Public Class frmSPLogin
                                     ' Attributes are applied in document order. A later matching
                                     ' Credentials element overwrites earlier values.
                                     For k = 0 To xmk.ChildNodes.Item(j).Attributes.Count - 1
-                                        l_attribute = xmk.ChildNodes.Item(j).Attributes.Item(k).Name.ToString
-                                        l_value = xmk.ChildNodes.Item(j).Attributes.Item(k).Value.ToString
+                                        l_attribute = xmk.ChildNodes.Item(j).Attributes.Item(k).Name
+                                        l_value = xmk.ChildNodes.Item(j).Attributes.Item(k).Value
                                         If l_attribute = "Type" Then
                                             ' Any Type other than "Custom", including an empty
                                             ' one, selects the current-account option. The
@@ -324,9 +321,6 @@ Public Class frmSPLogin
         Dim l_sp_list_options As String = ""
         Dim i As Integer
         Dim j As Integer
-        Dim k As Integer
-        Dim l_profile As String
-        Dim l_profile_node As String
         Dim l_profile_node_text As String
         Dim l_profile_node_value As String
         Dim l_site As String = ""
@@ -344,7 +338,7 @@ Public Class frmSPLogin
             j = 0
             For Each xmk As XmlNode In xmlnode
                 For i = 0 To xmk.ChildNodes.Count - 1
-                    l_profile_node_text = xmk.ChildNodes.Item(i).Name.ToString
+                    l_profile_node_text = xmk.ChildNodes.Item(i).Name
                     If l_profile_node_text = "Site" Then
                         If i_sp_site_url.Text = xmk.ChildNodes.Item(i).InnerText Then
                             j = -1

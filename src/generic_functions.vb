@@ -152,7 +152,7 @@ Public Class generic_functions
             frmMainPage.i_site_id.Items.Clear()
             For Each xmlnode In xmlnodelist
                 For i = 0 To xmlnode.ChildNodes.Count - 1
-                    If xmlnode.ChildNodes.Item(i).Name.ToString = "Site_ID" Then frmMainPage.i_site_id.Items.Add(xmlnode.ChildNodes.Item(i).InnerText)
+                    If xmlnode.ChildNodes.Item(i).Name = "Site_ID" Then frmMainPage.i_site_id.Items.Add(xmlnode.ChildNodes.Item(i).InnerText)
                 Next
             Next
         Catch ex As Exception
@@ -181,10 +181,10 @@ Public Class generic_functions
                 Dim m_WebdataUserID As String = ""
                 Dim m_WebdataPassword As String = ""
                 For i = 0 To xmlnode.ChildNodes.Count - 1
-                    If xmlnode.ChildNodes.Item(i).Name.ToString = "Site_ID" Then m_SiteID = xmlnode.ChildNodes.Item(i).InnerText
-                    If xmlnode.ChildNodes.Item(i).Name.ToString = "Site_Name" Then m_SiteName = xmlnode.ChildNodes.Item(i).InnerText
-                    If xmlnode.ChildNodes.Item(i).Name.ToString = "User_ID" Then m_WebdataUserID = xmlnode.ChildNodes.Item(i).InnerText
-                    If xmlnode.ChildNodes.Item(i).Name.ToString = "User_Password" Then m_WebdataPassword = xmlnode.ChildNodes.Item(i).InnerText
+                    If xmlnode.ChildNodes.Item(i).Name = "Site_ID" Then m_SiteID = xmlnode.ChildNodes.Item(i).InnerText
+                    If xmlnode.ChildNodes.Item(i).Name = "Site_Name" Then m_SiteName = xmlnode.ChildNodes.Item(i).InnerText
+                    If xmlnode.ChildNodes.Item(i).Name = "User_ID" Then m_WebdataUserID = xmlnode.ChildNodes.Item(i).InnerText
+                    If xmlnode.ChildNodes.Item(i).Name = "User_Password" Then m_WebdataPassword = xmlnode.ChildNodes.Item(i).InnerText
                 Next
                 If m_SiteID = sid Then
                     site_name = m_SiteName
