@@ -162,7 +162,7 @@ Partial Public Class frmMainPage
             Dim sp_xml_profile As XmlDocument = New XmlDocument()
             ' The profile file is <profile folder>\MDPSPCA_<site id>_<Windows user name>.xml, so
             ' each user and site pair has its own file.
-            sp_xml_profile.Load(i_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString() & ".xml")  'Get content
+            sp_xml_profile.Load(i_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & System.Environment.UserName & ".xml")  'Get content
             Dim xmlLevel1 As XmlNodeList = sp_xml_profile.GetElementsByTagName("Profile")
             ' Site, List and Category are carried forward in document order, so a Column only
             ' takes effect when it follows the Site, List and Category it belongs to. These values
@@ -229,7 +229,7 @@ Partial Public Class frmMainPage
         i_uploaded_category.Text = ""
         Try
             Dim sp_xml_profile As XmlDocument = New XmlDocument()
-            sp_xml_profile.Load(i_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString() & ".xml")  'Get content
+            sp_xml_profile.Load(i_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & System.Environment.UserName & ".xml")  'Get content
             Dim xmlLevel1 As XmlNodeList = sp_xml_profile.GetElementsByTagName("Profile")
             For Each xmlLevel2 As XmlNode In xmlLevel1
                 For i = 0 To xmlLevel2.ChildNodes.Count - 1
@@ -288,7 +288,7 @@ Partial Public Class frmMainPage
         Dim attrib_value As String = ""
         Try
             Dim sp_xml_profile As XmlDocument = New XmlDocument()
-            sp_xml_profile.Load(i_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString() & ".xml")  'Get content
+            sp_xml_profile.Load(i_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & System.Environment.UserName & ".xml")  'Get content
             Dim xmlLevel1 As XmlNodeList = sp_xml_profile.GetElementsByTagName("Profile")
             For Each xmlLevel2 As XmlNode In xmlLevel1
                 l_site = "" : u_list_name = "" : l_actual_name = "" : l_cat_name = ""
@@ -348,7 +348,7 @@ Partial Public Class frmMainPage
             Try
 
                 Dim sp_xml_profile As XmlDocument = New XmlDocument()
-                sp_xml_profile.Load(i_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString() & ".xml")  'Get content
+                sp_xml_profile.Load(i_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & System.Environment.UserName & ".xml")  'Get content
                 Dim xmlLevel1 As XmlNodeList = sp_xml_profile.GetElementsByTagName("Profile")
                 i = 0
                 l_site = ""
@@ -490,9 +490,5 @@ Partial Public Class frmMainPage
             End If
         End If
     End Sub
-
-
-#Region "PrivateProperties"
-#End Region
 
 End Class

@@ -20,8 +20,8 @@ Partial Public Class frmMainPage
         generic_functions.obreren_log("SPCA,  APPLICATION VERSION", Application.ProductVersion)
 
 
-        Me.Left = (System.Windows.Forms.SystemInformation.PrimaryMonitorSize.Width.ToString) / 2 - Me.Width / 2
-        Me.Top = (System.Windows.Forms.SystemInformation.PrimaryMonitorSize.Height.ToString) / 2 - Me.Height / 2
+        Me.Left = System.Windows.Forms.SystemInformation.PrimaryMonitorSize.Width / 2 - Me.Width / 2
+        Me.Top = System.Windows.Forms.SystemInformation.PrimaryMonitorSize.Height / 2 - Me.Height / 2
 
 
         Me.Text = My.Application.Info.Title
@@ -312,7 +312,7 @@ Partial Public Class frmMainPage
             this_sql = this_sql & "where site_id = '[SID]' "
             this_sql = this_sql & "and folder_type = 'PROFILE' "
             this_sql = this_sql & "and computer_id = '" & Environment.MachineName.ToString.Replace("'", "''") & "' "
-            this_sql = this_sql & "and security_id = '" & Environment.UserName.ToString.Replace("'", "''") & "' "
+            this_sql = this_sql & "and security_id = '" & Environment.UserName.Replace("'", "''") & "' "
             this_sql = this_sql & "and client_application = 'SPC' "
             this_sql = this_sql & "and " & random_and_for_query()
             webdata_sql = this_sql

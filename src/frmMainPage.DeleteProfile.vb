@@ -109,7 +109,7 @@ Partial Public Class frmMainPage
                 ' Single quotes are doubled so machine and user names containing an apostrophe
                 ' stay inside the SQL string literals.
                 webdata_sql &= "and computer_id = '" & Replace(System.Environment.MachineName.ToString, "'", "''") & "' "
-                webdata_sql &= "and security_id = '" & Replace(System.Environment.UserName.ToString, "'", "''") & "' "
+                webdata_sql &= "and security_id = '" & Replace(System.Environment.UserName, "'", "''") & "' "
                 webdata_sql &= "and client_application = 'SPC' "
                 webdata_sql &= "and " & random_and_for_query()
                 My.Forms.webdata.ShowDialog()
@@ -190,8 +190,8 @@ Partial Public Class frmMainPage
                     ' The profile file and its temporary copy sit side by side, e.g.
                     ' C:\P\MDPSPCA_7_u1.xml and C:\P\new_MDPSPCA_7_u1.xml for site 7 and Windows
                     ' user u1.
-                    t = i_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString & ".xml"
-                    ar = i_profile_folder.Text & "\new_MDPSPCA_" & i_site_id.Text & "_" & System.Environment.UserName.ToString & ".xml"
+                    t = i_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & System.Environment.UserName & ".xml"
+                    ar = i_profile_folder.Text & "\new_MDPSPCA_" & i_site_id.Text & "_" & System.Environment.UserName & ".xml"
                     Dim profile_rewritten As Boolean = True
 
                     Try

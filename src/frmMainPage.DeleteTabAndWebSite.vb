@@ -20,7 +20,7 @@ Partial Public Class frmMainPage
             Dim pos As Integer = 0
             Dim O_SearchPattern As String
             Dim O_StrPosition As Integer
-            Dim mdp_whitespace As String
+            Dim attribute_name As String
             Dim old_original_file_name As String = ""
             Dim old_mdp_file_name As String = ""
             Dim old_category As String = ""
@@ -53,15 +53,15 @@ Partial Public Class frmMainPage
                                 temp_value = node_item.ChildNodes.Item(i).Name
                                 If temp_value = "File" Then
                                     For j = 0 To node_item.ChildNodes.Item(i).Attributes.Count - 1
-                                        mdp_whitespace = node_item.ChildNodes.Item(i).Attributes.Item(j).Name
+                                        attribute_name = node_item.ChildNodes.Item(i).Attributes.Item(j).Name
                                         temp_value = node_item.ChildNodes.Item(i).Attributes.Item(j).Value
-                                        If mdp_whitespace = "Original_Name" Then old_original_file_name = temp_value
-                                        If mdp_whitespace = "MDP_Name" Then old_mdp_file_name = temp_value
-                                        If mdp_whitespace = "Category" Then old_category = temp_value
-                                        If mdp_whitespace = "Size" Then old_size = temp_value
-                                        If mdp_whitespace = "Date" Then old_date = temp_value
-                                        If mdp_whitespace = "Owner" Then old_owner = temp_value
-                                        If mdp_whitespace = "Source" Then old_source = temp_value
+                                        If attribute_name = "Original_Name" Then old_original_file_name = temp_value
+                                        If attribute_name = "MDP_Name" Then old_mdp_file_name = temp_value
+                                        If attribute_name = "Category" Then old_category = temp_value
+                                        If attribute_name = "Size" Then old_size = temp_value
+                                        If attribute_name = "Date" Then old_date = temp_value
+                                        If attribute_name = "Owner" Then old_owner = temp_value
+                                        If attribute_name = "Source" Then old_source = temp_value
                                     Next
                                     If old_category = Me.i_uploaded_category.Text Then
                                         If old_mdp_file_name = Me.i_uploaded_file_list.Text Then
@@ -95,7 +95,7 @@ Partial Public Class frmMainPage
     End Sub
 
     Private Sub delete_file_history(ByVal ofname, ByVal FSA_history_xml)
-        Dim mdp_whitespace As String = ""
+        Dim attribute_name As String = ""
         Dim temp_value As String = ""
         Dim original_xml_name As String = ""
         Dim mdp_xml_name As String
@@ -135,16 +135,16 @@ Partial Public Class frmMainPage
                         source_xml = ""
 
                         For j = 0 To node_item.ChildNodes.Item(i).Attributes.Count - 1
-                            mdp_whitespace = node_item.ChildNodes.Item(i).Attributes.Item(j).Name
+                            attribute_name = node_item.ChildNodes.Item(i).Attributes.Item(j).Name
                             temp_value = node_item.ChildNodes.Item(i).Attributes.Item(j).Value
 
-                            If mdp_whitespace = "Original_Name" Then original_xml_name = temp_value
-                            If mdp_whitespace = "MDP_Name" Then mdp_xml_name = temp_value
-                            If mdp_whitespace = "Category" Then category_xml = temp_value
-                            If mdp_whitespace = "Size" Then size_xml = temp_value
-                            If mdp_whitespace = "Date" Then date_xml = temp_value
-                            If mdp_whitespace = "Owner" Then owner_xml = temp_value
-                            If mdp_whitespace = "Source" Then source_xml = temp_value
+                            If attribute_name = "Original_Name" Then original_xml_name = temp_value
+                            If attribute_name = "MDP_Name" Then mdp_xml_name = temp_value
+                            If attribute_name = "Category" Then category_xml = temp_value
+                            If attribute_name = "Size" Then size_xml = temp_value
+                            If attribute_name = "Date" Then date_xml = temp_value
+                            If attribute_name = "Owner" Then owner_xml = temp_value
+                            If attribute_name = "Source" Then source_xml = temp_value
 
                         Next
                         If System.IO.Path.GetFileName(ofname) = mdp_xml_name Then
@@ -246,7 +246,7 @@ Partial Public Class frmMainPage
                 wf = wf & "where site_id = '[SID]' "
                 wf = wf & "and folder_type = 'DOCUMENT' "
                 wf = wf & "and computer_id = '" & Environment.MachineName.ToString.Replace("'", "''") & "' "
-                wf = wf & "and security_id = '" & Environment.UserName.ToString.Replace("'", "''") & "' "
+                wf = wf & "and security_id = '" & Environment.UserName.Replace("'", "''") & "' "
                 wf = wf & "and client_application = 'SPC' "
                 wf = wf & "and " & random_and_for_query()
                 webdata_functions.webdata_sql = wf
@@ -320,7 +320,7 @@ Partial Public Class frmMainPage
                 sql_text = sql_text & "where account_id = '" & Replace(account_id, "'", "''") & "' "
                 sql_text = sql_text & "and computer_id = '" & Environment.MachineName.ToString.Replace("'", "''") & "' "
                 sql_text = sql_text & "and product_id = 'SPCA' "
-                sql_text = sql_text & "and license_id = '" & Environment.UserName.ToString.Replace("'", "''") & "' "
+                sql_text = sql_text & "and license_id = '" & Environment.UserName.Replace("'", "''") & "' "
                 sql_text = sql_text & "and " & random_and_for_query()
                 webdata_functions.webdata_sql = sql_text
                 webdata.ShowDialog()
@@ -330,7 +330,7 @@ Partial Public Class frmMainPage
                 sql_text = sql_text & "where site_id = '[SID]' "
                 sql_text = sql_text & "and computer_id = '" & Environment.MachineName.ToString.Replace("'", "''") & "' "
                 sql_text = sql_text & "and client_application = 'SPCA' "
-                sql_text = sql_text & "and security_id = '" & Environment.UserName.ToString.Replace("'", "''") & "' "
+                sql_text = sql_text & "and security_id = '" & Environment.UserName.Replace("'", "''") & "' "
                 sql_text = sql_text & "and " & random_and_for_query()
                 webdata_functions.webdata_sql = sql_text
                 webdata.ShowDialog()

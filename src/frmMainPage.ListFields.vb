@@ -4,9 +4,6 @@ Imports System.Text
 Partial Public Class frmMainPage
     Inherits System.Windows.Forms.Form
 
-#Region "Variables"
-#End Region
-
 #Region "Function"
     ''' <summary>
     ''' FormatToAllXML formates all fields to a string from the SPList_Fields xml node

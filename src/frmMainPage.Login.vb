@@ -7,10 +7,6 @@ Imports BoxSync.Core
 Partial Public Class frmMainPage
     Inherits System.Windows.Forms.Form
 
-    ' Properties & Variables
-#Region " Organizations and Users "
-
-#End Region
     Private Function software_message() As Object
         Dim s_info_location As String
 

@@ -344,7 +344,7 @@ Partial Public Class frmMainPage
 
             ' The profile is read from <folder>\MDPSPCA_<site id>_<Windows user>.xml. A missing or
             ' malformed file throws, which is logged, and no controls change.
-            oXML.Load(i_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & Environment.UserName.ToString & ".xml")
+            oXML.Load(i_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & Environment.UserName & ".xml")
 
             ' Loop through the profile to find the correct site
             Dim nl2 As XmlNodeList = oXML.GetElementsByTagName("Profile")
@@ -509,7 +509,7 @@ Partial Public Class frmMainPage
 
             Dim oXML As New XmlDocument
 
-            oXML.Load(i_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & Environment.UserName.ToString & ".xml")
+            oXML.Load(i_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & Environment.UserName & ".xml")
 
             ' Loop through the profile to find the correct site
             Dim nl2 As XmlNodeList = oXML.GetElementsByTagName("Profile")

@@ -81,10 +81,10 @@ Partial Public Class frmMainPage
 
         ' Example: folder "C:\Profiles", site id "7", user "user1" gives
         ' "C:\Profiles\MDPSPCA_7_user1.xml". One file is kept per site id and Windows user.
-        Dim i_fso_file As String = i_profile_folder.Text + "\MDPSPCA_" + i_site_id.Text + "_" + Environment.UserName.ToString + ".xml"
+        Dim i_fso_file As String = i_profile_folder.Text + "\MDPSPCA_" + i_site_id.Text + "_" + Environment.UserName + ".xml"
         ' The new content is written to this "new_" file while the original is still being read.
         ' The original is replaced only after the writer has closed.
-        Dim i_fso_file_update As String = i_profile_folder.Text + "\new_MDPSPCA_" + i_site_id.Text + "_" + Environment.UserName.ToString + ".xml"
+        Dim i_fso_file_update As String = i_profile_folder.Text + "\new_MDPSPCA_" + i_site_id.Text + "_" + Environment.UserName + ".xml"
 
         Try
 
@@ -438,7 +438,7 @@ Partial Public Class frmMainPage
             list_update = list_update + "from obreren_client_folder "
             list_update = list_update + "where site_id = '[SID]' "
             list_update = list_update + "and computer_id = '" + Replace(Environment.MachineName.ToString, "'", "''") + "' "
-            list_update = list_update + "and security_id = '" + Replace(Environment.UserName.ToString, "'", "''") + "' "
+            list_update = list_update + "and security_id = '" + Replace(Environment.UserName, "'", "''") + "' "
             list_update = list_update + "and folder_type = 'PROFILE' "
             list_update = list_update + "and client_application = 'SPCA' "
             list_update = list_update + "and " & generic_functions.random_and_for_query()
@@ -453,7 +453,7 @@ Partial Public Class frmMainPage
                 list_update = list_update + "select "
                 list_update = list_update + "'[SID]',"
                 list_update = list_update + "'" + Replace(Environment.MachineName.ToString, "'", "''") + "',"
-                list_update = list_update + "'" + Replace(Environment.UserName.ToString, "'", "''") + "',"
+                list_update = list_update + "'" + Replace(Environment.UserName, "'", "''") + "',"
                 ' Single quotes in the folder path are doubled like the other literals.
                 list_update = list_update + "'" + Replace(i_profile_folder.Text, "'", "''") + "', "
                 list_update = list_update + "'PROFILE', "
@@ -465,7 +465,7 @@ Partial Public Class frmMainPage
                 list_update = "update obreren_client_folder set folder = '" + Replace(i_profile_folder.Text, "'", "''") + "' "
                 list_update = list_update + "where site_id = '[SID]' "
                 list_update = list_update + "and computer_id = '" + Replace(Environment.MachineName.ToString, "'", "''") + "' "
-                list_update = list_update + "and security_id = '" + Replace(Environment.UserName.ToString, "'", "''") + "' "
+                list_update = list_update + "and security_id = '" + Replace(Environment.UserName, "'", "''") + "' "
                 list_update = list_update + "and folder_type = 'PROFILE' "
                 list_update = list_update + "and client_application = 'SPCA' "
                 list_update = list_update + "and " & generic_functions.random_and_for_query()

@@ -266,15 +266,15 @@ Partial Public Class frmMainPage
                 Try
                     If o_previous_profile_folder.Text <> "" Then
                         If o_previous_profile_folder.Text <> i_profile_folder.Text Then
-                            Dim msource As String = o_previous_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & Environment.UserName.ToString & ".xml"
-                            Dim mdestination As String = i_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & Environment.UserName.ToString & ".xml"
+                            Dim msource As String = o_previous_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & Environment.UserName & ".xml"
+                            Dim mdestination As String = i_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & Environment.UserName & ".xml"
                             FileCopy(msource, mdestination)
-                            Kill(o_previous_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & Environment.UserName.ToString & ".xml")
+                            Kill(o_previous_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & Environment.UserName & ".xml")
 
                             push_sql = "update obreren_client_folder set folder = '" & i_profile_folder.Text.Replace("'", "''") & "' "
                             push_sql = push_sql & "where site_id = '[SID]' "
                             push_sql = push_sql & "and computer_id = '" & Environment.MachineName.ToString.Replace("'", "''") & "' "
-                            push_sql = push_sql & "and security_id = '" & Environment.UserName.ToString.Replace("'", "''") & "' "
+                            push_sql = push_sql & "and security_id = '" & Environment.UserName.Replace("'", "''") & "' "
                             push_sql = push_sql & "and folder_type = 'PROFILE' "
                             push_sql = push_sql & "and client_application = 'SPCA' "
                             push_sql = push_sql & "and " & random_and_for_query()
@@ -294,7 +294,7 @@ Partial Public Class frmMainPage
                 push_sql = push_sql & "from obreren_client_folder "
                 push_sql = push_sql & "where site_id = '[SID]' "
                 push_sql = push_sql & "and computer_id = '" & Environment.MachineName.ToString.Replace("'", "''") & "' "
-                push_sql = push_sql & "and security_id = '" & Environment.UserName.ToString.Replace("'", "''") & "' "
+                push_sql = push_sql & "and security_id = '" & Environment.UserName.Replace("'", "''") & "' "
                 push_sql = push_sql & "and folder_type = 'PROFILE' "
                 push_sql = push_sql & "and client_application = 'SPCA' "
                 push_sql = push_sql & "and " & random_and_for_query()
@@ -305,7 +305,7 @@ Partial Public Class frmMainPage
                     push_sql = push_sql & "select "
                     push_sql = push_sql & "'[SID]',"
                     push_sql = push_sql & "'" & Environment.MachineName.ToString.Replace("'", "''") & "',"
-                    push_sql = push_sql & "'" & Environment.UserName.ToString.Replace("'", "''") & "',"
+                    push_sql = push_sql & "'" & Environment.UserName.Replace("'", "''") & "',"
                     push_sql = push_sql & "'" & i_profile_folder.Text.Replace("'", "''") & "', "
                     push_sql = push_sql & "'PROFILE', "
                     push_sql = push_sql & "'SPCA' "
@@ -317,7 +317,7 @@ Partial Public Class frmMainPage
                     push_sql = "update obreren_client_folder set folder = '" & i_profile_folder.Text.Replace("'", "''") & "' "
                     push_sql = push_sql & "where site_id = '[SID]' "
                     push_sql = push_sql & "and computer_id = '" & Environment.MachineName.ToString.Replace("'", "''") & "' "
-                    push_sql = push_sql & "and security_id = '" & Environment.UserName.ToString.Replace("'", "''") & "' "
+                    push_sql = push_sql & "and security_id = '" & Environment.UserName.Replace("'", "''") & "' "
                     push_sql = push_sql & "and folder_type = 'PROFILE' "
                     push_sql = push_sql & "and client_application = 'SPCA' "
                     push_sql = push_sql & "and " & random_and_for_query()

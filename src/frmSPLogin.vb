@@ -19,12 +19,11 @@ Public Class frmSPLogin
 
     
     Private Sub frmSPLogin_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Centres the form on the primary monitor. The width is turned into a string and converted
-        ' back to Double for the division, and the result is rounded when assigned to Left.
+        ' Centres the form on the primary monitor; the result is rounded when assigned to Left.
         ' Example: a 1920-wide screen and a 703-wide form give 960 - 351.5 = 608.5, which becomes
         ' 608.
-        Me.Left = (SystemInformation.PrimaryMonitorSize.Width.ToString / 2) - (Me.Width / 2)
-        Me.Top = (SystemInformation.PrimaryMonitorSize.Height.ToString / 2) - (Me.Height / 2)
+        Me.Left = (SystemInformation.PrimaryMonitorSize.Width / 2) - (Me.Width / 2)
+        Me.Top = (SystemInformation.PrimaryMonitorSize.Height / 2) - (Me.Height / 2)
         initialize_objects()
         load_site_list()
     End Sub
@@ -56,30 +55,30 @@ Public Class frmSPLogin
                 ' The same path is built in get_site_values and b_delete_connection_Click and must
                 ' stay the same in all three. A missing or unreadable file is swallowed and leaves
                 ' the list empty.
-                xmldoc.Load(frmMainPage.i_profile_folder.Text & "\MDPSPCA_" & frmMainPage.i_site_id.Text & "_" & System.Environment.UserName.ToString & ".xml")
-                System.Diagnostics.Debug.Print(frmMainPage.i_profile_folder.Text & "\MDPSPCA_" & frmMainPage.i_site_id.Text & "_" & System.Environment.UserName.ToString & ".xml")
+                xmldoc.Load(frmMainPage.i_profile_folder.Text & "\MDPSPCA_" & frmMainPage.i_site_id.Text & "_" & System.Environment.UserName & ".xml")
+                System.Diagnostics.Debug.Print(frmMainPage.i_profile_folder.Text & "\MDPSPCA_" & frmMainPage.i_site_id.Text & "_" & System.Environment.UserName & ".xml")
                 Dim j As Integer
                 Dim k As Integer
                 xmlnode = xmldoc.GetElementsByTagName("Profile")
-                For Each xmk As XmlNode In xmlnode
-                    For m = 0 To xmk.ChildNodes.Count - 1
-                        l_profile_source = xmk.ChildNodes.Item(m).Name
+                For Each profile_element As XmlNode In xmlnode
+                    For m = 0 To profile_element.ChildNodes.Count - 1
+                        l_profile_source = profile_element.ChildNodes.Item(m).Name
                         ' Only Site children of Profile elements are listed. Exact duplicates are
                         ' added once, and blank or whitespace-only values are skipped. The
                         ' duplicate test does not trim, so "x" and " x" both appear.
                         If l_profile_source = "Site" Then
                             j = 0
                             For k = 0 To i_sp_site_url.Items.Count - 1
-                                If i_sp_site_url.Items(k) = xmk.ChildNodes.Item(m).InnerText Then
+                                If i_sp_site_url.Items(k) = profile_element.ChildNodes.Item(m).InnerText Then
                                     j = -1
                                     Exit For
                                 End If
                             Next
-                            System.Diagnostics.Debug.Print(xmk.ChildNodes.Item(m).InnerText & "xxx")
+                            System.Diagnostics.Debug.Print(profile_element.ChildNodes.Item(m).InnerText & "xxx")
                             If j = 0 Then
-                                If Not Trim(xmk.ChildNodes.Item(m).InnerText) = "" Then
-                                    i_sp_site_url.Items.Add(xmk.ChildNodes.Item(m).InnerText)
-                                    System.Diagnostics.Debug.Print(xmk.ChildNodes.Item(m).InnerText & " - " & i_sp_site_url.Items.Count)
+                                If Not Trim(profile_element.ChildNodes.Item(m).InnerText) = "" Then
+                                    i_sp_site_url.Items.Add(profile_element.ChildNodes.Item(m).InnerText)
+                                    System.Diagnostics.Debug.Print(profile_element.ChildNodes.Item(m).InnerText & " - " & i_sp_site_url.Items.Count)
                                 End If
 
                             End If
@@ -124,32 +123,32 @@ Public Class frmSPLogin
             Dim l_value As String = ""
             Dim l_tmp_profile_source As String = ""
 
-            xmldoc.Load(frmMainPage.i_profile_folder.Text & "\MDPSPCA_" & frmMainPage.i_site_id.Text & "_" & System.Environment.UserName.ToString & ".xml")
+            xmldoc.Load(frmMainPage.i_profile_folder.Text & "\MDPSPCA_" & frmMainPage.i_site_id.Text & "_" & System.Environment.UserName & ".xml")
             xmlnode = xmldoc.GetElementsByTagName("Profile")
             i = 0
             l_site = ""
-            For Each xmk As XmlNode In xmlnode
-                For j = 0 To xmk.ChildNodes.Count - 1
-                    l_profile_node = xmk.ChildNodes.Item(j).Name
-                    l_profile_node_text = xmk.ChildNodes.Item(j).Name
+            For Each profile_element As XmlNode In xmlnode
+                For j = 0 To profile_element.ChildNodes.Count - 1
+                    l_profile_node = profile_element.ChildNodes.Item(j).Name
+                    l_profile_node_text = profile_element.ChildNodes.Item(j).Name
                     ' A Credentials element applies to the most recent Site read before it. That
                     ' Site carries over into later Profile elements because l_site and i are never
                     ' reset.
                     If l_profile_node_text = "Site" Then
                         i = -1
-                        l_site = xmk.ChildNodes.Item(j).InnerText
+                        l_site = profile_element.ChildNodes.Item(j).InnerText
                     Else
                         If l_profile_node_text = "List" Then
-                            l_profile_node_value = xmk.ChildNodes.Item(j).InnerText
+                            l_profile_node_value = profile_element.ChildNodes.Item(j).InnerText
                         Else
                             If l_profile_node_text = "Credentials" Then
                                 If cmd = "CREDENTIALS" And i_sp_site_url.Text = l_site Then
 
                                     ' Attributes are applied in document order. A later matching
                                     ' Credentials element overwrites earlier values.
-                                    For k = 0 To xmk.ChildNodes.Item(j).Attributes.Count - 1
-                                        l_attribute = xmk.ChildNodes.Item(j).Attributes.Item(k).Name
-                                        l_value = xmk.ChildNodes.Item(j).Attributes.Item(k).Value
+                                    For k = 0 To profile_element.ChildNodes.Item(j).Attributes.Count - 1
+                                        l_attribute = profile_element.ChildNodes.Item(j).Attributes.Item(k).Name
+                                        l_value = profile_element.ChildNodes.Item(j).Attributes.Item(k).Value
                                         If l_attribute = "Type" Then
                                             ' Any Type other than "Custom", including an empty
                                             ' one, selects the current-account option. The
@@ -333,14 +332,14 @@ Public Class frmSPLogin
             Dim l_value As String = ""
             Dim l_tmp_profile_source As String = ""
 
-            xmldoc.Load(frmMainPage.i_profile_folder.Text & "\MDPSPCA_" & frmMainPage.i_site_id.Text & "_" & System.Environment.UserName.ToString & ".xml")
+            xmldoc.Load(frmMainPage.i_profile_folder.Text & "\MDPSPCA_" & frmMainPage.i_site_id.Text & "_" & System.Environment.UserName & ".xml")
             xmlnode = xmldoc.GetElementsByTagName("Profile")
             j = 0
-            For Each xmk As XmlNode In xmlnode
-                For i = 0 To xmk.ChildNodes.Count - 1
-                    l_profile_node_text = xmk.ChildNodes.Item(i).Name
+            For Each profile_element As XmlNode In xmlnode
+                For i = 0 To profile_element.ChildNodes.Count - 1
+                    l_profile_node_text = profile_element.ChildNodes.Item(i).Name
                     If l_profile_node_text = "Site" Then
-                        If i_sp_site_url.Text = xmk.ChildNodes.Item(i).InnerText Then
+                        If i_sp_site_url.Text = profile_element.ChildNodes.Item(i).InnerText Then
                             j = -1
                             Exit For
                         End If

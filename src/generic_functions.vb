@@ -395,7 +395,7 @@ Public Class generic_functions
                     m_sql &= "where account_id = '" & Replace(account_id, "'", "''") & "' "
                     m_sql &= "and computer_id  = '" & Environment.MachineName.ToString & "' "
                     m_sql &= "and product_id  = '" & Replace(product_id, "'", "''") & "' "
-                    m_sql &= "and license_id = '" & Replace(Environment.UserName.ToString, "'", "''") & "' "
+                    m_sql &= "and license_id = '" & Replace(Environment.UserName, "'", "''") & "' "
                     m_sql &= "and " & random_and_for_query()
 
                     '************************
@@ -421,7 +421,7 @@ Public Class generic_functions
                             m_sql &= "select "
                             m_sql &= "'" & Replace(account_id, "'", "''") & "',"
                             m_sql &= "'" & Replace(product_id, "'", "''") & "',"
-                            m_sql &= "'" & Replace(Environment.UserName.ToString, "'", "''") & "',"
+                            m_sql &= "'" & Replace(Environment.UserName, "'", "''") & "',"
                             m_sql &= "'" & Environment.MachineName.ToString & "',"
                             m_sql &= "'" & Replace(current_version, "'", "''") & "' "
                             m_sql &= "where " & random_and_for_query()

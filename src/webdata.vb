@@ -6,7 +6,7 @@ Public Class webdata
 
     Private Sub webdata_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim bb As Point = New Point
-        Dim fom_link As String = ""
+        Dim query_url As String = ""
 
         bb.x = frmMainPage.Location.X
         bb.y = frmMainPage.Location.Y
@@ -15,15 +15,15 @@ Public Class webdata
         Me.ShowInTaskbar = True
 
         If frmMainPage.i_account_id.Text <> "" Then
-            Dim tmp_mdp As String = (webdata_functions.webdata_sql)
+            Dim tmp_mdp As String = webdata_functions.webdata_sql
             tmp_mdp = compress(tmp_mdp)
             tmp_mdp = RijndaelSimple.Encrypt(tmp_mdp, RijndaelSimple.passPhrase, RijndaelSimple.saltValue, RijndaelSimple.hashAlgorithm, RijndaelSimple.passwordIterations, RijndaelSimple.initVector, RijndaelSimple.keySize)
             tmp_mdp = Replace(tmp_mdp, "+", "!!!!!")
 
-            fom_link = webdata_functions.webdata_url & "?u=" & Uri.EscapeDataString(frmMainPage.i_account_id.Text) & "&p=" & Uri.EscapeDataString(frmMainPage.i_account_password.Text) & "&s=" & Uri.EscapeDataString(frmMainPage.i_site_id.Text) & "&src=MDP&cmd=" & tmp_mdp
+            query_url = webdata_functions.webdata_url & "?u=" & Uri.EscapeDataString(frmMainPage.i_account_id.Text) & "&p=" & Uri.EscapeDataString(frmMainPage.i_account_password.Text) & "&s=" & Uri.EscapeDataString(frmMainPage.i_site_id.Text) & "&src=MDP&cmd=" & tmp_mdp
             Dim headerdata As String = "HTTP_REFERER: " & webdata_functions.MAC_Address & "|" & frmMainPage.i_account_id.Text & Chr(13) & Chr(10)
 
-            Me.WebBrowser1.Navigate(fom_link, Nothing, Nothing, headerdata)
+            Me.WebBrowser1.Navigate(query_url, Nothing, Nothing, headerdata)
         Else
             Me.Close()
         End If
@@ -99,7 +99,6 @@ Public Class webdata
     End Function
 
     Private Sub WebBrowser1_DocumentCompleted(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles WebBrowser1.DocumentCompleted
-        webdata_functions.webdata_output = ""
         webdata_functions.webdata_output = WebBrowser1.DocumentText
         process_sqldata()
 
