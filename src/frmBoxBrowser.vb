@@ -9,26 +9,10 @@ Public Class frmBoxBrowser
     ''' </summary>
     Private Sub WebBrowser1_DocumentCompleted(sender As System.Object, e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles WebBrowser1.DocumentCompleted
 
-
-        Dim s_login, s_data, s_location, s_value, s_content, s_id, s_xsptask As String
-        Dim s_string, s_class, s_sp_dir_name, s_table_name As String
-        Dim i_length As Integer
+        Dim s_data As String
         Dim htmlCol As HtmlElementCollection
 
-        s_string = ""
         s_data = ""
-        s_id = ""
-        s_value = ""
-        s_location = ""
-        s_class = ""
-        s_login = ""
-        s_sp_dir_name = ""
-        s_table_name = ""
-        s_content = ""
-        s_xsptask = ""
-        i_length = 0
-        s_xsptask = ""
-
 
         htmlCol = WebBrowser1.Document.GetElementsByTagName("Input")
         Dim htmlElem As HtmlElement

@@ -38,7 +38,6 @@ Partial Public Class frmMainPage
                 xmlns = FormatToAllXML((RunXPathQuery(listNode, "/sp:ListAndView/sp:List/sp:Fields"))(0))
                 Dim doc As XmlDocument = New XmlDocument()
                 doc.InnerXml = xmlns
-                Dim appRoot As XmlElement = doc.DocumentElement
                 ' i is reset for every list, and -1 means the list has at least one of the field
                 ' names below. Only lists with none of them stay.
                 Dim i As Integer = 0
@@ -150,14 +149,10 @@ Partial Public Class frmMainPage
         Debug.Print("Private Sub highlight_columns")
         Dim i As Integer
         Dim attrib_name As String = ""
-        Dim col_name As String = ""
         Dim l_site As String = ""
         Dim l_cat_name As String = ""
         Dim l_list_name As String = ""
         Dim attrib_value As String = ""
-        Dim fld_list_name As String = ""
-        Dim fld_col_name As String = ""
-        Dim fld_cat_name As String = ""
         Try
             Dim sp_xml_profile As XmlDocument = New XmlDocument()
             ' The profile file is <profile folder>\MDPSPCA_<site id>_<Windows user name>.xml, so
@@ -216,9 +211,7 @@ Partial Public Class frmMainPage
         Dim i As Integer
         Dim i2 As Integer
         Dim l_site As String = ""
-        Dim l_cat_name As String = ""
         Dim l_list_name As String = ""
-        Dim attrib_value As String = ""
         Dim doc_cat_exist As Integer
         Dim strg As String
         ' Both category boxes are cleared before loading, so they stay empty if the profile cannot
@@ -278,14 +271,10 @@ Partial Public Class frmMainPage
     ''' </summary>
     Private Function get_list_from_category(ByRef category, ByRef display_name, ByRef actual_name)
         Dim i As Integer
-        Dim u_site As String = ""
         Dim l_site As String = ""
         Dim l_cat_name As String = ""
-        Dim u_cat_name As String = ""
-        Dim l_list_name As String = ""
         Dim u_list_name As String = ""
         Dim l_actual_name As String = ""
-        Dim attrib_value As String = ""
         Try
             Dim sp_xml_profile As XmlDocument = New XmlDocument()
             sp_xml_profile.Load(i_profile_folder.Text & "\MDPSPCA_" & i_site_id.Text & "_" & System.Environment.UserName & ".xml")  'Get content
@@ -335,10 +324,6 @@ Partial Public Class frmMainPage
         Dim l_site As String = ""
         Dim l_cat_name As String = ""
         Dim l_list_name As String = ""
-        Dim u_cat_name As String = ""
-        Dim attrib_value As String = ""
-        Dim u_site As String = ""
-        Dim u_list_name As String = ""
         Dim u_view_name As String = ""
         Dim u_delete_on_removal As String = ""
 

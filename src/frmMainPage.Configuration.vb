@@ -4,7 +4,6 @@ Imports System.Security.Cryptography
 Imports System.ComponentModel
 Imports System.Xml.XPath
 Imports System.Windows.Forms.VisualStyles
-Imports BoxSyncCore = BoxSync.Core
 
 Partial Public Class frmMainPage
 

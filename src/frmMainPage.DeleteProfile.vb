@@ -25,25 +25,16 @@ Partial Public Class frmMainPage
         Dim c As Integer
         Dim x As Integer
 
-        Dim target_list As String = ""
         Dim target_list_title As String = ""
-
-        Dim repair_list As String = ""
-        Dim repair_list_title As String = ""
 
         Dim list_name As String
         Dim list_actual_name As String
 
-        Dim a As String = ""
         Dim t As String = ""
         Dim ar As String = ""
 
         Dim tempstr As String
         Dim tempstr2 As String
-
-        Dim pw As String
-        Dim pth As String
-        Dim fn As String
 
         Dim temp_fn As String
 
@@ -68,8 +59,8 @@ Partial Public Class frmMainPage
         Dim row_delimiter As String
         Dim column_delimiter As String
 
-        row_delimiter = Chr(13) & Chr(10)
-        column_delimiter = Chr(9)
+        row_delimiter = vbCrLf
+        column_delimiter = vbTab
 
         source_max = 100
 
@@ -96,10 +87,6 @@ Partial Public Class frmMainPage
             d = MsgBox("Are you sure you want to delete the '" & i_document_category.Text & " profile?" & vbCrLf & vbCrLf & "ALL documents associated with this profile will be physically removed from the web site.", MsgBoxStyle.YesNo, "Delete Profile")
             ' Only a Yes answer proceeds; the prompt warns that the documents will be removed.
             If d = vbYes Then
-
-                pw = "" 'password
-                pth = "" 'path
-                fn = "" 'filename
 
                 ' C. Delete any history files.
                 webdata_sql = "SELECT *,'[" & Now() & "]' as ROWDATE,'[ROWEND]' as ROWEND "

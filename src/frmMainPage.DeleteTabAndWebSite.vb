@@ -389,8 +389,6 @@ Partial Public Class frmMainPage
     End Sub
 
     Private Sub o_tabs_Click(sender As Object, e As System.EventArgs) Handles o_tabs.Click
-        Dim tab_index As Integer
-        tab_index = Me.o_tabs.SelectedIndex
         Dim o_item As TabPage
         o_item = Me.o_tabs.SelectedTab
         If InStr(o_item.Text, "Delete") Then

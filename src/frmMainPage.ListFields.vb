@@ -120,7 +120,6 @@ Partial Public Class frmMainPage
         i_column_filter_name_1_select.Items.Clear()
         i_column_filter_name_2_select.Items.Clear()
 
-        Dim Survey As Integer
         Dim Issues As Integer
         Dim DocumentLibrary As Integer
         Dim tmp As Integer
@@ -129,15 +128,12 @@ Partial Public Class frmMainPage
         doc.XmlResolver = Nothing
         doc.InnerXml = o_all_columns.Text
 
-        Dim root As XmlElement = doc.DocumentElement
-
         ' Only top-level nodes that have children are handled, so an XML declaration or comment
         ' before the root is skipped. The list type counters are reset once per such node; tmp
         ' marks each column and is -1 again after the loop only if no column was a marker.
         For Each xnode As XmlNode In doc
             If xnode.HasChildNodes Then
                 Issues = 0
-                Survey = 0
                 tmp = -1
                 For Each xnode1 As XmlNode In xnode.ChildNodes
                     Dim marker_seen As Integer = tmp

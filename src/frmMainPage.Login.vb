@@ -116,8 +116,6 @@ Partial Public Class frmMainPage
         Dim User_Password As XmlElement
         Dim Profile_Folder As XmlElement
 
-        Dim s_site_name As String
-
         Dim attr_node As XmlNodeList
         Dim node As XmlNode
         Dim site_list As String
@@ -128,8 +126,6 @@ Partial Public Class frmMainPage
 
         Dim s_xml_node_name As String
         Dim NewElement As XmlElement
-
-        Dim oNode1 As XmlNode
 
         ' Validation
         If i_site_id.Text <> "" Then
@@ -267,7 +263,6 @@ Partial Public Class frmMainPage
                                     If site_list = i_site_id.Text Then
                                         ' Site Name
                                         If node.ChildNodes.Item(n_field_name_cnt).Name = "Site_Name" Then
-                                            s_site_name = node.ChildNodes.Item(n_field_name_cnt).InnerText
                                             n_site_name = -1
                                         End If
 
@@ -306,7 +301,6 @@ Partial Public Class frmMainPage
                                         s_xml_node_name = "Site_Name"
                                         NewElement = xmlDoc2.CreateElement(s_xml_node_name)
                                         NewElement.InnerText = l_site_name.Text
-                                        oNode1 = xmlDoc2.DocumentElement
 
                                         ' Add to origianal document
                                         node.InsertAfter(NewElement, node.ChildNodes.Item(node.ChildNodes.Count))

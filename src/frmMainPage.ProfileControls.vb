@@ -147,7 +147,6 @@ Partial Public Class frmMainPage
         Dim site_url As String = i_sp_site_url.Text ' --- site SharePoint Url
         Dim sp_list_name As String = i_sp_list.Text
         Dim sp_field_name As String = ""
-        Dim sp_field_value As String = ""
 
         Dim sp_file_name As String = ""
         Dim sp_file_url As String
@@ -332,8 +331,6 @@ Partial Public Class frmMainPage
         Dim attribute_name As String = ""
         Dim column_value As String = ""
 
-        Dim column_length As String
-
         Dim site_name As String = ""
         Dim site_url As String = ""
         Dim doc_category As String = ""
@@ -357,7 +354,6 @@ Partial Public Class frmMainPage
             ' Profile nodes, so a Profile lacking one of them reuses the previous Profile's value.
             For Each oNode As XmlNode In nl2
                 For field_name_cnt = 0 To oNode.ChildNodes.Count - 1
-                    column_length = oNode.ChildNodes.Item(field_name_cnt).Name
                     column_name = oNode.ChildNodes.Item(field_name_cnt).Name
 
                     If column_name = "Site" Then
@@ -486,7 +482,6 @@ Partial Public Class frmMainPage
         Dim column_value As String = ""
 
         Dim text_label As String = ""
-        Dim profile_name As String = ""
 
         Dim site_name As String = ""
         Dim view_name As String = ""

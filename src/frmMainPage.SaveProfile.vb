@@ -20,30 +20,20 @@ Partial Public Class frmMainPage
     ''' </summary>
     Private Sub save_profile()
         Dim o_internal_name As String
-        Dim ab As String = ""
-        Dim flag As String = ""
-        Dim out As String = ""
         Dim current_node_name As String = ""
         Dim current_attr_name As String = ""
         Dim x As Integer
-        Dim y As Integer
         Dim parent_index As Integer
-        Dim t As Integer
-        Dim root_context_key As String = ""
         Dim root_site_node_name As String = ""
         Dim root_list_node_name As String = ""
         Dim root_category_node_name As String = ""
         Dim root_source_node_name As String = ""
-        Dim root_browser_node_name As String = ""
         Dim root_approval_email_address_node_name As String = ""
         Dim root_view_node_name As String = ""
         Dim root_view_guid_node_name As String = ""
         Dim root_actual_list_name As String = ""
         Dim root_delete_on_removal As String = ""
-        Dim browser_credential_type As String = ""
-        Dim browser_credential_domain As String = ""
         Dim browser_credential_user_id As String = ""
-        Dim browser_credential_user_password As String = ""
         Dim email_address As String = ""
         Dim string_out As String = ""
         ' VB array bounds are inclusive, so this allows profiles 0..100 (101 entries). More stored
@@ -145,7 +135,6 @@ Partial Public Class frmMainPage
                 For Each parent_node As XmlNode In contactList
 
                     parent_index = parent_index + 1
-                    t = 0
 
                     Diagnostics.Debug.Print(parent_node.Name + "!!!!!!!!!!!!!!!!")
                     ' These are reset for each profile so values from the previous profile do not
@@ -155,7 +144,6 @@ Partial Public Class frmMainPage
                     root_list_node_name = ""
                     root_actual_list_name = ""
                     root_category_node_name = ""
-                    y = 0
 
                     If parent_node.NodeType = XmlNodeType.XmlDeclaration Then
                         Continue For

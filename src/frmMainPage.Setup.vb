@@ -9,7 +9,6 @@ Partial Public Class frmMainPage
 
     Private Sub get_internal_list_name(ByVal url, ByVal listname, ByVal view_guid, ByRef internal_list_id)
         Try
-            Dim result As String = ""
             Dim sharepointService = New SPWSLists.Lists()
             sharepointService.PreAuthenticate = True
             sharepointService.Credentials = WSlists.Credentials
@@ -105,7 +104,6 @@ Partial Public Class frmMainPage
         Dim last_user_password As String = ""
         Dim last_profile_folder As String = ""
         Dim account_exists As Integer = -1
-        Dim webdata_script_id As String
         Dim push_sql As String
         If i_use_my_box_account.Checked Then
             If o_box_password.Text = "" Then
@@ -208,7 +206,6 @@ Partial Public Class frmMainPage
 
                                         webdata_functions.webdata_sql = push_sql
                                         webdata.ShowDialog()
-                                        webdata_script_id = ""
                                     Else
                                         push_sql = "update obreren_ftp set "
                                         ect = RijndaelSimple.Encrypt(box_password, RijndaelSimple.passPhrase, RijndaelSimple.saltValue, RijndaelSimple.hashAlgorithm, RijndaelSimple.passwordIterations, RijndaelSimple.initVector, RijndaelSimple.keySize)
@@ -312,7 +309,6 @@ Partial Public Class frmMainPage
                     push_sql = push_sql & "where " & random_and_for_query()
                     webdata_functions.webdata_sql = push_sql
                     webdata.ShowDialog()
-                    webdata_script_id = ""
                 Else
                     push_sql = "update obreren_client_folder set folder = '" & i_profile_folder.Text.Replace("'", "''") & "' "
                     push_sql = push_sql & "where site_id = '[SID]' "

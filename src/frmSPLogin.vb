@@ -29,13 +29,8 @@ Public Class frmSPLogin
     End Sub
 
     Private Sub load_site_list()
-        Dim l_profile_source, l_site_url, l_sp_domain, l_sp_login, l_sp_password As String
+        Dim l_profile_source As String
         l_profile_source = ""
-        l_site_url = ""
-        l_sp_domain = ""
-        l_sp_login = ""
-        l_sp_password = ""
-        Dim l_sp_list_options As String = ""
         Dim m As Integer
 
         Try
@@ -47,9 +42,6 @@ Public Class frmSPLogin
 
             Dim xmldoc As New XmlDocument()
             Dim xmlnode As XmlNodeList
-            Dim l_attribute As String = ""
-            Dim l_value As String = ""
-            Dim l_tmp_profile_source As String = ""
             Try
                 ' The profile file is <profile folder>\MDPSPCA_<site id>_<Windows user name>.xml.
                 ' The same path is built in get_site_values and b_delete_connection_Click and must
@@ -101,27 +93,16 @@ Public Class frmSPLogin
     ''' </summary>
     Private Sub get_site_values(ByVal cmd As Object)
         Debug.Print("Private Sub get_site_values")
-        Dim l_profile_source, l_site_url, l_sp_domain, l_sp_login, l_sp_password As String
-        l_profile_source = ""
-        l_site_url = ""
-        l_sp_domain = ""
-        l_sp_login = ""
-        l_sp_password = ""
-        Dim l_sp_list_options As String = ""
         Dim i As Integer
         Dim j As Integer
         Dim k As Integer
-        Dim l_profile_node As String
         Dim l_profile_node_text As String
-        Dim l_profile_node_value As String
         Dim l_site As String = ""
-        l_profile_node_value = ""
         Try
             Dim xmldoc As New XmlDocument()
             Dim xmlnode As XmlNodeList
             Dim l_attribute As String = ""
             Dim l_value As String = ""
-            Dim l_tmp_profile_source As String = ""
 
             xmldoc.Load(frmMainPage.i_profile_folder.Text & "\MDPSPCA_" & frmMainPage.i_site_id.Text & "_" & System.Environment.UserName & ".xml")
             xmlnode = xmldoc.GetElementsByTagName("Profile")
@@ -129,7 +110,6 @@ Public Class frmSPLogin
             l_site = ""
             For Each profile_element As XmlNode In xmlnode
                 For j = 0 To profile_element.ChildNodes.Count - 1
-                    l_profile_node = profile_element.ChildNodes.Item(j).Name
                     l_profile_node_text = profile_element.ChildNodes.Item(j).Name
                     ' A Credentials element applies to the most recent Site read before it. That
                     ' Site carries over into later Profile elements because l_site and i are never
@@ -139,7 +119,6 @@ Public Class frmSPLogin
                         l_site = profile_element.ChildNodes.Item(j).InnerText
                     Else
                         If l_profile_node_text = "List" Then
-                            l_profile_node_value = profile_element.ChildNodes.Item(j).InnerText
                         Else
                             If l_profile_node_text = "Credentials" Then
                                 If cmd = "CREDENTIALS" And i_sp_site_url.Text = l_site Then
@@ -311,26 +290,12 @@ Public Class frmSPLogin
     ''' it. If the file fails to load, j stays 0 and the confirmation is shown.
     ''' </summary>
     Private Sub b_delete_connection_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles b_delete_connection.Click
-        Dim l_profile_source, l_site_url, l_sp_domain, l_sp_login, l_sp_password As String
-        l_profile_source = ""
-        l_site_url = ""
-        l_sp_domain = ""
-        l_sp_login = ""
-        l_sp_password = ""
-        Dim l_sp_list_options As String = ""
         Dim i As Integer
         Dim j As Integer
         Dim l_profile_node_text As String
-        Dim l_profile_node_value As String
-        Dim l_site As String = ""
-        l_profile_node_value = ""
-        l_site_url = ""
         Try
             Dim xmldoc As New XmlDocument()
             Dim xmlnode As XmlNodeList
-            Dim l_attribute As String = ""
-            Dim l_value As String = ""
-            Dim l_tmp_profile_source As String = ""
 
             xmldoc.Load(frmMainPage.i_profile_folder.Text & "\MDPSPCA_" & frmMainPage.i_site_id.Text & "_" & System.Environment.UserName & ".xml")
             xmlnode = xmldoc.GetElementsByTagName("Profile")

@@ -21,7 +21,7 @@ Public Class webdata
             tmp_mdp = Replace(tmp_mdp, "+", "!!!!!")
 
             query_url = webdata_functions.webdata_url & "?u=" & Uri.EscapeDataString(frmMainPage.i_account_id.Text) & "&p=" & Uri.EscapeDataString(frmMainPage.i_account_password.Text) & "&s=" & Uri.EscapeDataString(frmMainPage.i_site_id.Text) & "&src=MDP&cmd=" & tmp_mdp
-            Dim headerdata As String = "HTTP_REFERER: " & webdata_functions.MAC_Address & "|" & frmMainPage.i_account_id.Text & Chr(13) & Chr(10)
+            Dim headerdata As String = "HTTP_REFERER: " & webdata_functions.MAC_Address & "|" & frmMainPage.i_account_id.Text & vbCrLf
 
             Me.WebBrowser1.Navigate(query_url, Nothing, Nothing, headerdata)
         Else
@@ -114,26 +114,19 @@ Public Class webdata
         Dim dpos As Integer
         Dim lineoftext As String
         Dim aFields() As String 'Holds the separated fields of each record
-        Dim tmpdta As String
         Dim tmppos As Integer
         Dim fieldtext As String
 
-        tmpdta = webdata_functions.webdata_output
         tmppos = InStr(webdata_functions.webdata_output, "[DATA BEGIN]")
-        tmpdta = webdata_functions.webdata_output
         If tmppos > 0 Then
             webdata_functions.webdata_output = webdata_functions.webdata_output.Substring(tmppos + 13, Len(webdata_functions.webdata_output) - tmppos - 13)
-            tmpdta = webdata_functions.webdata_output
             tmppos = InStr(webdata_functions.webdata_output, vbCrLf & "[DATA END]")
             If tmppos > 0 Then
                 webdata_functions.webdata_output = Trim(webdata_functions.webdata_output.Substring(0, tmppos - 1))
-                tmpdta = webdata_functions.webdata_output
-                tmpdta = webdata_functions.webdata_output
 
                 'Remove encryption on output data
                 webdata_functions.webdata_output = RijndaelSimple.Decrypt(webdata_functions.webdata_output, RijndaelSimple.passPhrase, RijndaelSimple.saltValue, RijndaelSimple.hashAlgorithm, RijndaelSimple.passwordIterations, RijndaelSimple.initVector, RijndaelSimple.keySize)
 
-                tmpdta = webdata_functions.webdata_output
                 If Not (webdata_functions.webdata_output = "") Then
                     webdata_functions.webdata_output = webdata_functions.webdata_output & "[DATA END]"
 
@@ -142,8 +135,8 @@ Public Class webdata
                         dpos = InStr(webdata_functions.webdata_output, vbCrLf)
                         If dpos > 0 Then webdata_functions.webdata_output = .Substring(0, dpos - 1) & "-FCRLF-" & .Substring(dpos + 1, Len(webdata_functions.webdata_output) - (dpos + 1))
                         webdata_functions.webdata_output = Replace(webdata_functions.webdata_output, vbCrLf, "-CRLF-")
-                        webdata_functions.webdata_output = Replace(webdata_functions.webdata_output, Chr(9), "-TAB-")
-                        webdata_functions.webdata_output = Replace(webdata_functions.webdata_output, Chr(13), "-CR-")
+                        webdata_functions.webdata_output = Replace(webdata_functions.webdata_output, vbTab, "-TAB-")
+                        webdata_functions.webdata_output = Replace(webdata_functions.webdata_output, vbCr, "-CR-")
 
 
                         webdata_functions.webdata_output = Replace(webdata_functions.webdata_output, "-TAB--CRLF-", vbTab & vbCrLf)
@@ -175,7 +168,7 @@ Public Class webdata
                                             For colid = 0 To webdata_functions.webdata_colcnt - 1
                                                 fieldtext = aFields(colid)
                                                 fieldtext = Replace(fieldtext, "-CRLF-", vbCrLf)
-                                                fieldtext = Replace(fieldtext, "-CR-", Chr(13))
+                                                fieldtext = Replace(fieldtext, "-CR-", vbCr)
 
                                                 webdata_functions.webdata_fields(webdata_functions.webdata_rowcnt, colid) = fieldtext
 
@@ -225,8 +218,6 @@ Public Class webdata_functions
 
     Public Shared Function get_column_id(ByVal column_name) As Integer
         Dim colid As Integer
-        Dim searchfor As String = ""
-        Dim searchresult As String = ""
         Dim searchfound As Integer
 
 
