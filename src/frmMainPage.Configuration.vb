@@ -310,7 +310,7 @@ Partial Public Class frmMainPage
             this_sql = this_sql & "from obreren_client_folder "
             this_sql = this_sql & "where site_id = '[SID]' "
             this_sql = this_sql & "and folder_type = 'PROFILE' "
-            this_sql = this_sql & "and computer_id = '" & Environment.MachineName.ToString.Replace("'", "''") & "' "
+            this_sql = this_sql & "and computer_id = '" & Environment.MachineName.Replace("'", "''") & "' "
             this_sql = this_sql & "and security_id = '" & Environment.UserName.Replace("'", "''") & "' "
             this_sql = this_sql & "and client_application = 'SPC' "
             this_sql = this_sql & "and " & random_and_for_query()

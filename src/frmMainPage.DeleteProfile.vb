@@ -95,7 +95,7 @@ Partial Public Class frmMainPage
                 webdata_sql &= "and folder_type = 'DOCUMENT' "
                 ' Single quotes are doubled so machine and user names containing an apostrophe
                 ' stay inside the SQL string literals.
-                webdata_sql &= "and computer_id = '" & Replace(System.Environment.MachineName.ToString, "'", "''") & "' "
+                webdata_sql &= "and computer_id = '" & Replace(System.Environment.MachineName, "'", "''") & "' "
                 webdata_sql &= "and security_id = '" & Replace(System.Environment.UserName, "'", "''") & "' "
                 webdata_sql &= "and client_application = 'SPC' "
                 webdata_sql &= "and " & random_and_for_query()

@@ -33,19 +33,18 @@ Partial Public Class frmMainPage
 
             For Each site_file As String In Directory.GetFiles(Me.i_profile_folder.Text)
 
-                history_site = LCase(site_file.ToString)
+                history_site = LCase(site_file)
                 O_SearchPattern = "MDPSPC_" & i_site_id.Text & "_" & sp_online_web_site & "_" & l_list_actual_name.Text
                 O_StrPosition = InStr(history_site, LCase(O_SearchPattern))
 
                 If O_StrPosition > 0 Then
                     O_SearchPattern = "_history.xml"
-                    O_StrPosition = InStr(LCase(site_file.ToString), O_SearchPattern)
+                    O_StrPosition = InStr(LCase(site_file), O_SearchPattern)
 
                     If O_StrPosition > 0 Then
                         'If the mdp history file is related to the selected sp site, load the file
                         Dim mdp_history_xml As New XmlDocument()
-                        Dim temp_site As String = site_file.ToString
-                        mdp_history_xml.Load(temp_site)
+                        mdp_history_xml.Load(site_file)
                         Dim itemList As XmlNodeList = mdp_history_xml.GetElementsByTagName("History")
                         Dim node_item As XmlNode
                         For Each node_item In itemList
@@ -75,7 +74,7 @@ Partial Public Class frmMainPage
                                             l_date_time_stamp.Text = old_date
                                             l_owner.Text = old_owner
                                             l_original_source.Text = old_source
-                                            l_history_file.Text = temp_site
+                                            l_history_file.Text = site_file
                                             pos = -1
                                             Exit For
                                         End If
@@ -245,7 +244,7 @@ Partial Public Class frmMainPage
                 wf = wf & "from mdp_client_folder "
                 wf = wf & "where site_id = '[SID]' "
                 wf = wf & "and folder_type = 'DOCUMENT' "
-                wf = wf & "and computer_id = '" & Environment.MachineName.ToString.Replace("'", "''") & "' "
+                wf = wf & "and computer_id = '" & Environment.MachineName.Replace("'", "''") & "' "
                 wf = wf & "and security_id = '" & Environment.UserName.Replace("'", "''") & "' "
                 wf = wf & "and client_application = 'SPC' "
                 wf = wf & "and " & random_and_for_query()
@@ -318,7 +317,7 @@ Partial Public Class frmMainPage
                 account_id = webdata_functions.webdata_fields(1, webdata_functions.get_column_id("account_id"))
                 sql_text = "delete mdp_license "
                 sql_text = sql_text & "where account_id = '" & Replace(account_id, "'", "''") & "' "
-                sql_text = sql_text & "and computer_id = '" & Environment.MachineName.ToString.Replace("'", "''") & "' "
+                sql_text = sql_text & "and computer_id = '" & Environment.MachineName.Replace("'", "''") & "' "
                 sql_text = sql_text & "and product_id = 'SPCA' "
                 sql_text = sql_text & "and license_id = '" & Environment.UserName.Replace("'", "''") & "' "
                 sql_text = sql_text & "and " & random_and_for_query()
@@ -328,7 +327,7 @@ Partial Public Class frmMainPage
                 'Second, delete all profile information
                 sql_text = "delete mdp_client_folder "
                 sql_text = sql_text & "where site_id = '[SID]' "
-                sql_text = sql_text & "and computer_id = '" & Environment.MachineName.ToString.Replace("'", "''") & "' "
+                sql_text = sql_text & "and computer_id = '" & Environment.MachineName.Replace("'", "''") & "' "
                 sql_text = sql_text & "and client_application = 'SPCA' "
                 sql_text = sql_text & "and security_id = '" & Environment.UserName.Replace("'", "''") & "' "
                 sql_text = sql_text & "and " & random_and_for_query()

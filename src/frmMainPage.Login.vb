@@ -447,15 +447,15 @@ Partial Public Class frmMainPage
                 s_node_name = LCase(s_node_name)
 
                 ' List has Profiles
-                If InStr(LCase(foundFile.ToString), LCase("MDPSPC_" & i_site_id.Text & "_" & sp_site_name & "_" & l_list_actual_name.Text)) > 0 Then
+                If InStr(LCase(foundFile), LCase("MDPSPC_" & i_site_id.Text & "_" & sp_site_name & "_" & l_list_actual_name.Text)) > 0 Then
 
                     ' Check for History File
-                    If InStr(LCase(foundFile.ToString), "_history.xml") > 0 Then
+                    If InStr(LCase(foundFile), "_history.xml") > 0 Then
 
                         xmlDoc = New XmlDocument()
 
 
-                        fileReader = (foundFile.ToString())
+                        fileReader = foundFile
                         xmlDoc.Load(fileReader)
 
 

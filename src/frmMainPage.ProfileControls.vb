@@ -246,7 +246,7 @@ Partial Public Class frmMainPage
                                     ' VB array bounds are inclusive, so this buffer starts at 100001
                                     ' bytes; it doubles whenever it is full, so the whole file is read.
                                     Dim bytebuffer(100000) As Byte
-                                    Dim maxbuffer As Integer = Convert.ToInt32(bytebuffer.Length)
+                                    Dim maxbuffer As Integer = bytebuffer.Length
                                     Dim currentpos As Integer = 0
                                     Dim readblocks As Integer
 
@@ -258,8 +258,8 @@ Partial Public Class frmMainPage
                                         If readblocks = 0 Then
                                             Exit Do
                                         End If
-                                        currentpos = CInt((currentpos + readblocks))
-                                        maxbuffer = CInt((maxbuffer - readblocks))
+                                        currentpos = currentpos + readblocks
+                                        maxbuffer = maxbuffer - readblocks
                                         If maxbuffer = 0 Then
                                             ReDim Preserve bytebuffer(bytebuffer.Length * 2 - 1)
                                             maxbuffer = bytebuffer.Length - currentpos

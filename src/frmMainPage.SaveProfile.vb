@@ -425,7 +425,7 @@ Partial Public Class frmMainPage
             list_update = "SELECT *,'[" + Now + "]' as ROWDATE,'[ROWEND]' as ROWEND "
             list_update = list_update + "from obreren_client_folder "
             list_update = list_update + "where site_id = '[SID]' "
-            list_update = list_update + "and computer_id = '" + Replace(Environment.MachineName.ToString, "'", "''") + "' "
+            list_update = list_update + "and computer_id = '" + Replace(Environment.MachineName, "'", "''") + "' "
             list_update = list_update + "and security_id = '" + Replace(Environment.UserName, "'", "''") + "' "
             list_update = list_update + "and folder_type = 'PROFILE' "
             list_update = list_update + "and client_application = 'SPCA' "
@@ -440,7 +440,7 @@ Partial Public Class frmMainPage
                 list_update = "insert into obreren_client_folder (site_id,  computer_id, security_id, folder, folder_type, client_application) "
                 list_update = list_update + "select "
                 list_update = list_update + "'[SID]',"
-                list_update = list_update + "'" + Replace(Environment.MachineName.ToString, "'", "''") + "',"
+                list_update = list_update + "'" + Replace(Environment.MachineName, "'", "''") + "',"
                 list_update = list_update + "'" + Replace(Environment.UserName, "'", "''") + "',"
                 ' Single quotes in the folder path are doubled like the other literals.
                 list_update = list_update + "'" + Replace(i_profile_folder.Text, "'", "''") + "', "
@@ -452,7 +452,7 @@ Partial Public Class frmMainPage
             Else
                 list_update = "update obreren_client_folder set folder = '" + Replace(i_profile_folder.Text, "'", "''") + "' "
                 list_update = list_update + "where site_id = '[SID]' "
-                list_update = list_update + "and computer_id = '" + Replace(Environment.MachineName.ToString, "'", "''") + "' "
+                list_update = list_update + "and computer_id = '" + Replace(Environment.MachineName, "'", "''") + "' "
                 list_update = list_update + "and security_id = '" + Replace(Environment.UserName, "'", "''") + "' "
                 list_update = list_update + "and folder_type = 'PROFILE' "
                 list_update = list_update + "and client_application = 'SPCA' "

@@ -70,8 +70,8 @@ Partial Public Class frmMainPage
         Dim ct
         If column_name <> "" Then
             For i_col = 0 To Me.i_column_names.Items.Count - 1 Step 1
-                If CType(Me.i_column_names.Items(i_col).SubItems.Item(1).Text, String) = column_name Then
-                    ct = CType(Me.i_column_names.Items(i_col).SubItems.Item(2).Text, String)
+                If Me.i_column_names.Items(i_col).SubItems.Item(1).Text = column_name Then
+                    ct = Me.i_column_names.Items(i_col).SubItems.Item(2).Text
                     Exit For
                 End If
             Next
@@ -270,7 +270,7 @@ Partial Public Class frmMainPage
 
                             push_sql = "update obreren_client_folder set folder = '" & i_profile_folder.Text.Replace("'", "''") & "' "
                             push_sql = push_sql & "where site_id = '[SID]' "
-                            push_sql = push_sql & "and computer_id = '" & Environment.MachineName.ToString.Replace("'", "''") & "' "
+                            push_sql = push_sql & "and computer_id = '" & Environment.MachineName.Replace("'", "''") & "' "
                             push_sql = push_sql & "and security_id = '" & Environment.UserName.Replace("'", "''") & "' "
                             push_sql = push_sql & "and folder_type = 'PROFILE' "
                             push_sql = push_sql & "and client_application = 'SPCA' "
@@ -290,7 +290,7 @@ Partial Public Class frmMainPage
                 push_sql = "SELECT *,'[" & Now() & "]' as ROWDATE,'[ROWEND]' as ROWEND "
                 push_sql = push_sql & "from obreren_client_folder "
                 push_sql = push_sql & "where site_id = '[SID]' "
-                push_sql = push_sql & "and computer_id = '" & Environment.MachineName.ToString.Replace("'", "''") & "' "
+                push_sql = push_sql & "and computer_id = '" & Environment.MachineName.Replace("'", "''") & "' "
                 push_sql = push_sql & "and security_id = '" & Environment.UserName.Replace("'", "''") & "' "
                 push_sql = push_sql & "and folder_type = 'PROFILE' "
                 push_sql = push_sql & "and client_application = 'SPCA' "
@@ -301,7 +301,7 @@ Partial Public Class frmMainPage
                     push_sql = "insert into obreren_client_folder (site_id,  computer_id, security_id, folder, folder_type, client_application) "
                     push_sql = push_sql & "select "
                     push_sql = push_sql & "'[SID]',"
-                    push_sql = push_sql & "'" & Environment.MachineName.ToString.Replace("'", "''") & "',"
+                    push_sql = push_sql & "'" & Environment.MachineName.Replace("'", "''") & "',"
                     push_sql = push_sql & "'" & Environment.UserName.Replace("'", "''") & "',"
                     push_sql = push_sql & "'" & i_profile_folder.Text.Replace("'", "''") & "', "
                     push_sql = push_sql & "'PROFILE', "
@@ -312,7 +312,7 @@ Partial Public Class frmMainPage
                 Else
                     push_sql = "update obreren_client_folder set folder = '" & i_profile_folder.Text.Replace("'", "''") & "' "
                     push_sql = push_sql & "where site_id = '[SID]' "
-                    push_sql = push_sql & "and computer_id = '" & Environment.MachineName.ToString.Replace("'", "''") & "' "
+                    push_sql = push_sql & "and computer_id = '" & Environment.MachineName.Replace("'", "''") & "' "
                     push_sql = push_sql & "and security_id = '" & Environment.UserName.Replace("'", "''") & "' "
                     push_sql = push_sql & "and folder_type = 'PROFILE' "
                     push_sql = push_sql & "and client_application = 'SPCA' "
