@@ -118,8 +118,7 @@ Public Class frmSPLogin
                         i = -1
                         l_site = profile_element.ChildNodes.Item(j).InnerText
                     Else
-                        If l_profile_node_text = "List" Then
-                        Else
+                        If l_profile_node_text <> "List" Then
                             If l_profile_node_text = "Credentials" Then
                                 If cmd = "CREDENTIALS" And i_sp_site_url.Text = l_site Then
 
